@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Main
     Inherits System.Windows.Forms.Form
+
+    'Form overrides Dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
     'Se puede modificar usando el Diseñador de Windows Forms.  
@@ -861,4 +877,95 @@ Partial Class Main
 
     End Sub
 
+    Friend WithEvents splitMain As System.Windows.Forms.SplitContainer
+    Friend WithEvents splitMailboxes As System.Windows.Forms.SplitContainer
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents inboxID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents messageID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ingridTimeStamp As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents AddressFromDataGridViewTextBoxColumn2 As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents conversationId As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents PayloadDescription As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents AddressToDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PartyIdFromDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PartyIdToDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPActionDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPStartDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPMessageDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPPayloadDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents EBMSServiceDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TransportDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents signed As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents encrypted As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ackSent As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents inHasErrors As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ErrorDescriptionDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DeletedDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SourceDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents sourceFilename As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents InBoxBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents DS_InBox As DORRINOR.DS_InBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents sentboxId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents sentGridTimestamp As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents AddressFromDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents AddressToDataGridViewTextBoxColumn As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents DataGridViewAutoFilterTextBoxColumn1 As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents DataGridViewAutoFilterTextBoxColumn2 As DataGridViewAutoFilter.DataGridViewAutoFilterTextBoxColumn
+    Friend WithEvents PartyIdFromDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PartyIdToDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPActionDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPStartDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPMessageDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SOAPPayloadDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents EBMSServiceDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TransportDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn2 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ackReceived As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents outHasErrors As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ErrorDescriptionDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DeletedDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SentBoxBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents DS_SentBox As DORRINOR.DS_SentBox
+    Friend WithEvents mainStatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents tslblDateTime As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mainMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MessagesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteFromPOP3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CleanConsoleLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenMSH2FolderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewLogsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsMnEvents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgreementToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDisplayCPA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LaunchCPAFastEditorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelponlineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mainToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsBtnCheck As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBtnSend As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsBtnSettings As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsBtnEvents As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OutBoxFileSystemWatcher As System.IO.FileSystemWatcher
+    Friend WithEvents tmrAutoCheck As System.Windows.Forms.Timer
+    Friend WithEvents trayIcon01 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents trayMenu01 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents RestoreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SentBoxTableAdapter As DORRINOR.DS_SentBoxTableAdapters.SentBoxTableAdapter
+    Friend WithEvents InBoxTableAdapter As DORRINOR.DS_InBoxTableAdapters.InBoxTableAdapter
+    Friend WithEvents tmrReliability As System.Windows.Forms.Timer
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
 End Class

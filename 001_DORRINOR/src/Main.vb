@@ -12,7 +12,7 @@ Partial Public Class Main
     Friend WithEvents lblSentMessages As System.Windows.Forms.Label
 
     ''''Handles the complete data binding for the sent messages filter
-    Private Sub gridSentBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub gridSentBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles gridSentBox.DataBindingComplete
         'Get the filter status of the grid
         Dim strStatus As String = DataGridViewAutoFilterColumnHeaderCell.GetFilterStatus(gridSentBox)
 
@@ -43,7 +43,7 @@ Partial Public Class Main
     End Sub
 
     ''''''''''Handles the complete data binding for the inbox messages filter
-    Private Sub gridInBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub gridInBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles gridInBox.DataBindingComplete
         'Get the filter status of the grid
         Dim strStatus As String = DataGridViewAutoFilterColumnHeaderCell.GetFilterStatus(gridInBox)
 
@@ -71,11 +71,11 @@ Partial Public Class Main
 
     End Sub
 
-    Private Sub CleanConsoleLogToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CleanConsoleLogToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CleanConsoleLogToolStripMenuItem.Click
         txtLog.Clear()
     End Sub
 
-    Private Sub OpenMSH2FolderToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenMSH2FolderToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenMSH2FolderToolStripMenuItem.Click
         Dim p As New Process
         p.StartInfo.FileName = "explorer.exe"
         ' /n opens a new Explorer window and /e shows the folder tree, at the program's startup
@@ -83,17 +83,17 @@ Partial Public Class Main
         p.StartInfo.Arguments = "/n, /e, " + Application.StartupPath
         p.Start()
     End Sub
-    Private Sub ViewLogsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ViewLogsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewLogsToolStripMenuItem.Click
         Dim frm As New frmLogViewer
         ' ShowDialog blocks this window until the log viewer is closed.
         frm.ShowDialog()
     End Sub
 
-    Private Sub tsBtnevents_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsBtnevents_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsBtnEvents.Click, tsMnEvents.Click
         Dim ev As New frmEventConfigurator
         ev.ShowDialog()
     End Sub
-    Private Sub HelponlineToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HelponlineToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles HelponlineToolStripMenuItem.Click
         Dim url As String = My.Settings.HelpUrl
         ' Starting a URL goes through the shell, so it opens in the default handler for that
         ' address.
@@ -111,4 +111,13 @@ Partial Public Class Main
     Public Delegate Sub MessageSentFailureEventHandler(ByVal sender As Object, ByVal e As EventArgs)
     Public Delegate Sub SimpleMailReceivedEventHandler(ByVal sender As Object, ByVal e As EventArgs)
     Public Delegate Sub SimpleMailSentEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+
+    Public Event AckMessageReceived As AckMessageReceivedEventHandler
+    Public Event AttachmentSaved As AttachmentSavedEventHandler
+    Public Event ErrorMessageReceived As ErrorMessageReceivedEventHandler
+    Public Event MessageReceived As MessageReceivedEventHandler
+    Public Event MessageSent As MessageSentEventHandler
+    Public Event MessageSentFailure As MessageSentFailureEventHandler
+    Public Event SimpleMailReceived As SimpleMailReceivedEventHandler
+    Public Event SimpleMailSent As SimpleMailSentEventHandler
 End Class

@@ -2,7 +2,7 @@ Imports System.Xml
 Imports SharedComponents
 Imports System.Configuration
 
-Public Class frmMain
+Partial Public Class Main
 
     ''' <summary>
     ''' All working folders are created before the grids, timers or watcher need them.
@@ -120,7 +120,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub SendMessage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnSend.Click, SendToolStripMenuItem.Click
+    Friend Sub SendMessage(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnSend.Click, SendToolStripMenuItem.Click
         'if there is no file in outbox
         If Not sender Is Nothing Then
             ' Only a user click passes a sender. The watcher calls with Nothing, so no box is
@@ -240,7 +240,7 @@ Public Class frmMain
         sentPostProcess.Start()
     End Sub
 
-    Private Sub CheckForNewMessages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnCheck.Click, CheckToolStripMenuItem.Click
+    Friend Sub CheckForNewMessages(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsBtnCheck.Click, CheckToolStripMenuItem.Click
 
         ' Every downloaded message is counted, whatever its type, and the count numbers the log
         ' and popup entries.
@@ -464,7 +464,7 @@ Public Class frmMain
         If e.RowIndex <> -1 Then
             ' Cells(0) is the first column, which is bound to the ID field.
             Dim messageId As String = CStr(gridInBox.Rows(e.RowIndex).Cells(0).Value)
-            Dim messageWin As New frmShowMessage(messageId)
+            Dim messageWin As New frmShowMessage(messageId, CStr(gridInBox.Rows(e.RowIndex).Cells(sourceFilename.Index).Value))
             messageWin.ShowDialog()
         End If
     End Sub
@@ -518,30 +518,6 @@ Public Class frmMain
 
         Process.Start(CPAeditorPath)
 
-    End Sub
-
-    Private Sub gridSentBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles gridSentBox.DataBindingComplete
-        Dim filtered As String = DataGridViewAutoFilter.DataGridViewAutoFilterColumnHeaderCell.GetFilterStatus(gridSentBox)
-        If String.IsNullOrEmpty(filtered) Then
-            If My.Application.UICulture.Name = "en" Then lblSentMessages.Text = "Sent messages"
-            If My.Application.UICulture.Name = "it" Then lblSentMessages.Text = "Messaggi inviati"
-        Else
-            ' The filter status is split on spaces. Its first two tokens are shown as the
-            ' displayed count and the total.
-            If My.Application.UICulture.Name = "en" Then lblSentMessages.Text = "Sent messages" & " (filtered list, showing " & filtered.Split(" "c)(0) & " of " & filtered.Split(" "c)(1) & " messages)"
-            If My.Application.UICulture.Name = "it" Then lblSentMessages.Text = "Messaggi inviati" & " (lista filtrata, visualizzati " & filtered.Split(" "c)(0) & " di " & filtered.Split(" "c)(1) & " messaggi)"
-        End If
-    End Sub
-
-    Private Sub gridInBox_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles gridInBox.DataBindingComplete
-        Dim filtered As String = DataGridViewAutoFilter.DataGridViewAutoFilterColumnHeaderCell.GetFilterStatus(gridInBox)
-        If String.IsNullOrEmpty(filtered) Then
-            If My.Application.UICulture.Name = "en" Then lblReceivedMessages.Text = "Received messages"
-            If My.Application.UICulture.Name = "it" Then lblReceivedMessages.Text = "Messaggi ricevuti"
-        Else
-            If My.Application.UICulture.Name = "en" Then lblReceivedMessages.Text = "Received messages" & " (filtered list, showing " & filtered.Split(" "c)(0) & " of " & filtered.Split(" "c)(1) & " messages)"
-            If My.Application.UICulture.Name = "it" Then lblReceivedMessages.Text = "Messaggi ricevuti" & " (lista filtrata, visualizzati " & filtered.Split(" "c)(0) & " di " & filtered.Split(" "c)(1) & " messaggi)"
-        End If
     End Sub
 
     ''' <summary>

@@ -591,6 +591,66 @@ Namespace My
             End Set
         End Property
         
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property EnableSentPostProcess() As Boolean
+            Get
+                Return CType(Me("EnableSentPostProcess"),Boolean)
+            End Get
+            Set
+                Me("EnableSentPostProcess") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property SentPostProcess() As String
+            Get
+                Return CType(Me("SentPostProcess"),String)
+            End Get
+            Set
+                Me("SentPostProcess") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property EnableReceivePostProcess() As Boolean
+            Get
+                Return CType(Me("EnableReceivePostProcess"),Boolean)
+            End Get
+            Set
+                Me("EnableReceivePostProcess") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property ReceivePostProcess() As String
+            Get
+                Return CType(Me("ReceivePostProcess"),String)
+            End Get
+            Set
+                Me("ReceivePostProcess") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("""{0}""")>  _
+        Public Property ReceivePostProcessArguments() As String
+            Get
+                Return CType(Me("ReceivePostProcessArguments"),String)
+            End Get
+            Set
+                Me("ReceivePostProcessArguments") = value
+            End Set
+        End Property
+        
         Public Sub SetUserOverride(ByVal [property] As String, ByVal value As String)
             Me([property]) = value
         End Sub
