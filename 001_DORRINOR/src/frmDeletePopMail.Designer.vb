@@ -54,12 +54,12 @@ Partial Class frmDeletePopMail
         'colSubject
         '
         Me.colSubject.Text = "Subject"
-        Me.colSubject.Width = 240
+        Me.colSubject.Width = 200
         '
         'colDate
         '
         Me.colDate.Text = "Date"
-        Me.colDate.Width = 170
+        Me.colDate.Width = 210
         '
         'lblStatus
         '
