@@ -7,7 +7,7 @@ CREATE TABLE EventConfig (
     EventType       NVARCHAR(100) NOT NULL,
     ActionType      NVARCHAR(100) NOT NULL,
     MainArgument    NVARCHAR(200) NOT NULL,
-    OtherArguments  NVARCHAR(MAX) NULL
+    OtherArguments  NVARCHAR(MAX) NOT NULL
 );
 
 -- received messages
