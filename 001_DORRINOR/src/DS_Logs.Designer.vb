@@ -1,23 +1,63 @@
-' SKELETON (contract only) - to be replaced by the real typed dataset.
+'''<summary>
+'''Typed dataset of the Logs table, shown in the log viewer.
+'''</summary>
 Public Class DS_Logs
     Inherits Global.System.Data.DataSet
-    Private tableLogs As New LogsDataTable
+
+    Private tableLogs As LogsDataTable
+
     Public Sub New()
-        Me.Tables.Add(tableLogs)
+        MyBase.New
+        Me.DataSetName = "DS_Logs"
+        Me.tableLogs = New LogsDataTable()
+        MyBase.Tables.Add(Me.tableLogs)
     End Sub
+
     Public ReadOnly Property Logs() As LogsDataTable
         Get
-            Return tableLogs
+            Return Me.tableLogs
         End Get
     End Property
+
+    '''<summary>
+    '''The Logs table, one typed column for each column of the database table.
+    '''</summary>
     Public Class LogsDataTable
         Inherits Global.System.Data.DataTable
+
         Public Sub New()
             MyBase.New("Logs")
+            Me.Columns.Add("logID", GetType(Integer))
+            Me.Columns.Add("dateTime", GetType(DateTime))
+            Me.Columns.Add("entryType", GetType(String))
+            Me.Columns.Add("caller", GetType(String))
+            Me.Columns.Add("message", GetType(String))
+            Me.PrimaryKey = New Global.System.Data.DataColumn() {Me.Columns("logID")}
+            With Me.Columns("logID")
+                .AutoIncrement = True
+                .AutoIncrementSeed = -1
+                .AutoIncrementStep = -1
+                .ReadOnly = True
+            End With
+            Me.Columns("dateTime").AllowDBNull = False
+            Me.Columns("entryType").AllowDBNull = False
         End Sub
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New LogsRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(LogsRow)
+        End Function
     End Class
+
+    '''<summary>
+    '''A row of the Logs table.
+    '''</summary>
     Public Class LogsRow
         Inherits Global.System.Data.DataRow
+
         Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
             MyBase.New(rb)
         End Sub
@@ -25,24 +65,136 @@ Public Class DS_Logs
 End Class
 
 Namespace DS_LogsTableAdapters
+
+    '''<summary>
+    '''Fills the Logs table and writes its rows (Logger adds entries through Insert) on the database named by the MSH2ConnectionString setting.
+    '''</summary>
     Public Class LogsTableAdapter
         Inherits Global.System.ComponentModel.Component
-        Public Property ClearBeforeFill As Boolean
-        Public Function Fill(ByVal dataTable As DS_Logs.LogsDataTable) As Integer
-            Throw New NotImplementedException()
+
+        Private _adapter As Global.System.Data.SqlClient.SqlDataAdapter
+
+        Private _clearBeforeFill As Boolean
+
+        Public Sub New()
+            MyBase.New
+            Me.ClearBeforeFill = true
+        End Sub
+
+        Protected Friend ReadOnly Property Adapter() As Global.System.Data.SqlClient.SqlDataAdapter
+            Get
+                If (Me._adapter Is Nothing) Then
+                    Me.InitAdapter
+                End If
+                Return Me._adapter
+            End Get
+        End Property
+
+        Public Property ClearBeforeFill() As Boolean
+            Get
+                Return Me._clearBeforeFill
+            End Get
+            Set
+                Me._clearBeforeFill = value
+            End Set
+        End Property
+
+        Friend ReadOnly Property Connection() As Global.System.Data.SqlClient.SqlConnection
+            Get
+                Return Me.Adapter.SelectCommand.Connection
+            End Get
+        End Property
+
+        Friend WriteOnly Property Transaction() As Global.System.Data.SqlClient.SqlTransaction
+            Set
+                Me.Adapter.InsertCommand.Transaction = value
+                Me.Adapter.DeleteCommand.Transaction = value
+            End Set
+        End Property
+
+        Private Sub InitAdapter()
+            Dim connection As New Global.System.Data.SqlClient.SqlConnection(Global.DORRINOR.My.MySettings.Default.MSH2ConnectionString)
+            Me._adapter = New Global.System.Data.SqlClient.SqlDataAdapter("SELECT logID, dateTime, entryType, caller, message FROM Logs", connection)
+            Me._adapter.InsertCommand = New Global.System.Data.SqlClient.SqlCommand("INSERT INTO Logs (dateTime, entryType, caller, message) VALUES (@dateTime, @entryType, @caller, @message)", connection)
+            Me._adapter.InsertCommand.Parameters.Add("@dateTime", Global.System.Data.SqlDbType.DateTime, 0, "dateTime")
+            Me._adapter.InsertCommand.Parameters.Add("@entryType", Global.System.Data.SqlDbType.NVarChar, 50, "entryType")
+            Me._adapter.InsertCommand.Parameters.Add("@caller", Global.System.Data.SqlDbType.NVarChar, 255, "caller")
+            Me._adapter.InsertCommand.Parameters.Add("@message", Global.System.Data.SqlDbType.NVarChar, -1, "message")
+            Me._adapter.DeleteCommand = New Global.System.Data.SqlClient.SqlCommand("DELETE FROM Logs WHERE logID = @Original_logID", connection)
+            Me._adapter.DeleteCommand.Parameters.Add("@Original_logID", Global.System.Data.SqlDbType.Int, 0, "logID").SourceVersion = Global.System.Data.DataRowVersion.Original
+        End Sub
+
+        Public Overridable Function Fill(ByVal dataTable As DS_Logs.LogsDataTable) As Integer
+            If (Me.ClearBeforeFill = true) Then
+                dataTable.Clear
+            End If
+            Return Me.Adapter.Fill(dataTable)
+        End Function
+
+        Public Overridable Function Update(ByVal dataRows() As Global.System.Data.DataRow) As Integer
+            Return Me.Adapter.Update(dataRows)
+        End Function
+
+        Public Overridable Function Insert(ByVal dateTime As Date, ByVal entryType As String, ByVal caller As String, ByVal message As String) As Integer
+            Dim command As Global.System.Data.SqlClient.SqlCommand = Me.Adapter.InsertCommand
+            command.Parameters(0).Value = dateTime
+            command.Parameters(1).Value = entryType
+            command.Parameters(2).Value = If(caller, CObj(Global.System.DBNull.Value))
+            command.Parameters(3).Value = If(message, CObj(Global.System.DBNull.Value))
+            command.Connection.Open
+            Try
+                Return command.ExecuteNonQuery
+            Finally
+                command.Connection.Close
+            End Try
         End Function
     End Class
+
+    '''<summary>
+    '''Saves the changes of a DS_Logs in one transaction, in the order UpdateOrder names.
+    '''</summary>
     Public Class TableAdapterManager
         Inherits Global.System.ComponentModel.Component
+
         Public Enum UpdateOrderOption
             InsertUpdateDelete = 0
             UpdateInsertDelete = 1
         End Enum
+
+        ' The designers set it False: no copy of the dataset is kept.
         Public Property BackupDataSetBeforeUpdate As Boolean
+
         Public Property UpdateOrder As UpdateOrderOption
+
         Public Property LogsTableAdapter As LogsTableAdapter
-        Public Function UpdateAll(ByVal dataSet As DS_Logs) As Integer
-            Throw New NotImplementedException()
+
+        Public Overridable Function UpdateAll(ByVal dataSet As DS_Logs) As Integer
+            Dim connection As Global.System.Data.SqlClient.SqlConnection = Me.LogsTableAdapter.Connection
+            Dim states() As Global.System.Data.DataViewRowState = {Global.System.Data.DataViewRowState.Added, Global.System.Data.DataViewRowState.ModifiedCurrent, Global.System.Data.DataViewRowState.Deleted}
+            If (Me.UpdateOrder = UpdateOrderOption.UpdateInsertDelete) Then
+                states = New Global.System.Data.DataViewRowState() {Global.System.Data.DataViewRowState.ModifiedCurrent, Global.System.Data.DataViewRowState.Added, Global.System.Data.DataViewRowState.Deleted}
+            End If
+            Dim result As Integer = 0
+            connection.Open
+            Dim transaction As Global.System.Data.SqlClient.SqlTransaction = connection.BeginTransaction
+            Try
+                Me.LogsTableAdapter.Transaction = transaction
+                For Each state As Global.System.Data.DataViewRowState In states
+                    Dim rows() As Global.System.Data.DataRow = dataSet.Logs.Select(Nothing, Nothing, state)
+                    If (rows.Length > 0) Then
+                        result = (result + Me.LogsTableAdapter.Update(rows))
+                    End If
+                Next
+                transaction.Commit
+            Catch
+                transaction.Rollback
+                Throw
+            Finally
+                Me.LogsTableAdapter.Transaction = Nothing
+                connection.Close
+            End Try
+            Return result
         End Function
     End Class
+
 End Namespace
