@@ -287,7 +287,7 @@ namespace SecurityModule
                 EncryptedXml encryptedXML;
                 if (xmlMsg != null && userCert != null)
                 {
-                    encryptedXML = new EncryptedXml(xmlMsg);
+                    encryptedXML = new CertificateEncryptedXml(xmlMsg, userCert);
                     encryptedXML.DecryptDocument();
                 }
                 else if (xmlMsg == null)
@@ -499,6 +499,31 @@ namespace SecurityModule
                 throw new ebMSException("EBMS:1101", e.Message);
             }
             return opSucceded;
+        }
+    }
+
+    /// <summary>
+    /// Decrypts with the private key of the certificate it is given. Mono's EncryptedXml finds no key
+    /// for an X509Data key info (its X509Store.Close empties the certificates it handed out) and
+    /// knows no XML Encryption algorithm names.
+    /// </summary>
+    class CertificateEncryptedXml : EncryptedXml
+    {
+        private X509Certificate2 cert;
+
+        static CertificateEncryptedXml()
+        {
+            CryptoConfig.AddAlgorithm(typeof(RijndaelManaged), XmlEncAES256Url);
+        }
+
+        public CertificateEncryptedXml(XmlDocument document, X509Certificate2 cert) : base(document)
+        {
+            this.cert = cert;
+        }
+
+        public override byte[] DecryptEncryptedKey(EncryptedKey encryptedKey)
+        {
+            return cert.HasPrivateKey ? DecryptKey(encryptedKey.CipherData.CipherValue, (RSA)cert.PrivateKey, encryptedKey.EncryptionMethod.KeyAlgorithm == XmlEncRSAOAEPUrl) : null;
         }
     }
 
