@@ -14,8 +14,6 @@ Partial Public Class Main
 
         'check files/directories and if left out create them
         If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\CPA\") Then
-            ' Windows paths are not case-sensitive, so the Outbox folder created here is the same
-            ' folder the code reads and watches as OutBox.
             My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\CPA\")
         End If
         If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Data\") Then
@@ -76,6 +74,8 @@ Partial Public Class Main
         AddHandler Communication.MessageReceived, AddressOf MessageReceivedHandler
         ' Handlers are added on each load, which happens only once for the main form.
         AddHandler Communication.MessageSent, AddressOf MessageSentHandler
+        'Main's events, the timers and the Outbox watcher go through EventManager
+        EventManager.StartListening()
 
         'fill grids
         Try
@@ -92,8 +92,8 @@ Partial Public Class Main
 
         'sets watch and fire event for pending messages in OutBox folder
         'in this way the Outbox file system watcher will pick up pending files
-        'and the event NewXmlFileDetected will be fired.
-        OutBoxFileSystemWatcher.Path = Application.StartupPath + "\OutBox\"
+        'and EventManager will send them.
+        OutBoxFileSystemWatcher.Path = Application.StartupPath + "\Outbox\"
 
         'temp --------------------------------------
         tmrReliability.Enabled = True
@@ -103,11 +103,11 @@ Partial Public Class Main
     End Sub
 
     ''' <summary>
-    ''' A single Created event sends every file in the Outbox, not just the new one. The watcher is
-    ''' switched off meanwhile so that files arriving during the batch do not start a second, nested
-    ''' run. SynchronizingObject is the form, so this runs on the UI thread.
+    ''' Sends every file in the Outbox, not just the new one. The watcher is switched off meanwhile
+    ''' so that files arriving during the batch do not start a second, nested run. The watcher's
+    ''' Created event itself is handled by EventManager, which does the same.
     ''' </summary>
-    Private Sub NewXmlFileDetected(ByVal sender As System.Object, ByVal e As System.IO.FileSystemEventArgs) Handles OutBoxFileSystemWatcher.Created
+    Private Sub NewXmlFileDetected(ByVal sender As System.Object, ByVal e As System.IO.FileSystemEventArgs)
 
         'disables file watcher
         OutBoxFileSystemWatcher.EnableRaisingEvents = False
@@ -126,7 +126,7 @@ Partial Public Class Main
             ' Only a user click passes a sender. The watcher calls with Nothing, so no box is
             ' shown when running unattended. The count includes non-xml files, so if only those
             ' are present the box is skipped and nothing is sent.
-            If My.Computer.FileSystem.GetFiles(Application.StartupPath & "\OutBox\").Count = 0 Then
+            If My.Computer.FileSystem.GetFiles(Application.StartupPath & "\Outbox\").Count = 0 Then
                 If My.Application.UICulture.Name = "en" Then MsgBox("No files in Outbox folder", MsgBoxStyle.Information, Application.ProductName)
                 If My.Application.UICulture.Name = "it" Then MsgBox("Non ci sono file nella cartella Outbox", MsgBoxStyle.Information, Application.ProductName)
                 Exit Sub
@@ -134,7 +134,7 @@ Partial Public Class Main
         End If
 
         'prepares each matching file
-        For Each s As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\OutBox\")
+        For Each s As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\Outbox\")
             ' Only a case-insensitive .xml extension is handled. Other files are left in the
             ' Outbox untouched.
             If Microsoft.VisualBasic.Right(s, 4).ToLower = ".xml" Then
@@ -178,6 +178,7 @@ Partial Public Class Main
                         ' the outer Catch, which logs it and ends the whole batch.
                         DB.DeleteSentboxPlaceholder(res)
                         DB.RemoveWaitForAck(m.MessageId)
+                        RaiseEvent MessageSentFailure(EventType.MessageSent_Failure, New MSH2EventArgs(m))
                         Throw ex
                     End Try
 
@@ -538,7 +539,8 @@ Partial Public Class Main
     ' These handles the reliability layer
     '*********************************************
 
-    Private Sub tmrReliability_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrReliability.Tick
+    ' The timer's Tick is handled by EventManager (CheckReliabilityResend).
+    Private Sub tmrReliability_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Outbox events are held off until the resend loop has finished.
         OutBoxFileSystemWatcher.EnableRaisingEvents = False
 
@@ -583,24 +585,28 @@ Partial Public Class Main
     End Sub
 
 
-    Private Sub tmrAutoCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAutoCheck.Tick
-        ' The setting is checked again on every tick, so turning it off stops checks even though
-        ' the timer keeps running.
+    Private Sub tmrAutoCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The timer's Tick is handled by EventManager, which likewise checks the setting again on
+        ' every tick, so turning it off stops checks even though the timer keeps running.
         If My.Settings.AutoCheck_Enabled Then CheckForNewMessages(Nothing, Nothing)
     End Sub
 
     ''' <summary>
-    ''' Sent and received messages are forwarded the same way when forwarding is enabled.
+    ''' Communication's events go on as Main's events (sender is the EventType value), which
+    ''' EventManager handles, forwarding included.
     ''' </summary>
     Private Sub MessageSentHandler(ByVal sender As System.Object, ByVal e As MSH2EventArgs)
-        If My.Settings.ForwardMessages_Enabled Then
-            Communication.Forward(My.Settings.ForwardMessages_Address, e.MSH2Message)
-        End If
+        RaiseEvent MessageSent(sender, e)
     End Sub
 
     Private Sub MessageReceivedHandler(ByVal sender As System.Object, ByVal e As MSH2EventArgs)
-        If My.Settings.ForwardMessages_Enabled Then
-            Communication.Forward(My.Settings.ForwardMessages_Address, e.MSH2Message)
-        End If
+        Select Case sender
+            Case EventType.AckReceived : RaiseEvent AckMessageReceived(sender, e)
+            Case EventType.ErrorMessageReceived : RaiseEvent ErrorMessageReceived(sender, e)
+            Case EventType.SimpleMailReceived
+                RaiseEvent SimpleMailReceived(sender, e)
+                RaiseEvent AttachmentSaved(EventType.AttachmentSaved, e)
+            Case Else : RaiseEvent MessageReceived(sender, e)
+        End Select
     End Sub
 End Class

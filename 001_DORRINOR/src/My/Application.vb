@@ -1,0 +1,22 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' Runs before the main form is created. The texts compare UICulture.Name with "en" and
+        ''' "it" exactly, so the neutral culture is set on the thread (ChangeUICulture may give
+        ''' "en-US").
+        ''' </summary>
+        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            SetUICulture()
+        End Sub
+
+        ''' <summary>GUILanguage "Italian" or "Italiano" gives "it"; anything else "en".</summary>
+        Friend Sub SetUICulture()
+            Dim name As String = If(My.Settings.GUILanguage = "Italian" OrElse My.Settings.GUILanguage = "Italiano", "it", "en")
+            Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(name)
+        End Sub
+
+    End Class
+
+End Namespace
