@@ -93,7 +93,8 @@ Partial Public Class Main
         'sets watch and fire event for pending messages in OutBox folder
         'in this way the Outbox file system watcher will pick up pending files
         'and EventManager will send them.
-        OutBoxFileSystemWatcher.Path = Application.StartupPath + "\Outbox\"
+        ' Path.Combine: the watcher takes its path as written (Mono maps no backslashes there)
+        OutBoxFileSystemWatcher.Path = IO.Path.Combine(Application.StartupPath, "Outbox")
 
         'temp --------------------------------------
         tmrReliability.Enabled = True

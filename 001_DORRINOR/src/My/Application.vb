@@ -11,10 +11,15 @@ Namespace My
             SetUICulture()
         End Sub
 
-        ''' <summary>GUILanguage "Italian" or "Italiano" gives "it"; anything else "en".</summary>
+        ''' <summary>
+        ''' GUILanguage "Italian" or "Italiano" gives "it"; anything else "en". It is also the default
+        ''' of other threads, since work they hand to the window (the Outbox watcher's events) runs
+        ''' under their culture.
+        ''' </summary>
         Friend Sub SetUICulture()
             Dim name As String = If(My.Settings.GUILanguage = "Italian" OrElse My.Settings.GUILanguage = "Italiano", "it", "en")
-            Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(name)
+            Globalization.CultureInfo.DefaultThreadCurrentUICulture = New Globalization.CultureInfo(name)
+            Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.DefaultThreadCurrentUICulture
         End Sub
 
     End Class
