@@ -174,12 +174,14 @@ Public Class CPA
             End Select
             If _transport = TransportProtocol.SMTP Then
                 ' IndexOf must be greater than 0, so an SMTP endpoint that starts with "@" or has
-                ' no "@" is rejected. For HTTP, _receiverAddress stays Nothing.
+                ' no "@" is rejected. For HTTP, _receiverAddress is the endpoint URL.
                 If tAddress.IndexOf("@") > 0 Then
                     _receiverAddress = tAddress
                 Else
                     Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: attribute ""tp:Endpoint[@tp:Uri]"" invalid or not found")
                 End If
+            Else
+                _receiverAddress = tAddress
             End If
         Else
 
@@ -317,13 +319,14 @@ Public Class CPA
                     Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: element ""tp:TransportProtocol"" invalid or not found")
             End Select
             If _transport = TransportProtocol.SMTP Then
-                ' Same rule as the first-message branch. Only SMTP endpoints are stored as the
-                ' receiver address.
+                ' Same rule as the first-message branch.
                 If paddress.IndexOf("@") > 0 Then
                     _receiverAddress = paddress
                 Else
                     Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: attribute ""tp:Endpoint[@uri]"" invalid or not found")
                 End If
+            Else
+                _receiverAddress = paddress
             End If
 
         End If

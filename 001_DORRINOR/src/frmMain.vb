@@ -312,8 +312,8 @@ Partial Public Class Main
                         Dim xmlfile As String = ""
                         ' The id is the inbox row number looked up after the save. With
                         ' StartupPath C:\App, party P1 and number 42 this gives
-                        ' C:\AppInboxDORRINOR_P1_42.xml.
-                        xmlfile = Application.StartupPath & "\InboxDORRINOR_" & NewMessage.PartyIdFrom & "_" & id & ".xml"
+                        ' C:\App\Inbox\DORRINOR_P1_42.xml, the file SavePayloadToDisk wrote.
+                        xmlfile = Application.StartupPath & "\Inbox\DORRINOR_" & NewMessage.PartyIdFrom & "_" & id & ".xml"
                         ReceivePostProcess(xmlfile)
 
                     End If
