@@ -69,8 +69,7 @@ Namespace Global.SharedComponents
         End Sub
 
         Private Shared Sub SendMail(ByVal address As String, ByVal message As Message)
-            Using mail As New MailMessage(My.Settings.MyEmailAddress, address)
-                mail.Subject = My.Settings.SMTP_Subject
+            Using mail As New MailMessage(My.Settings.MyEmailAddress, address, My.Settings.SMTP_Subject, "")
                 If message.SOAPMessage IsNot Nothing Then mail.Attachments.Add(XmlAttachment(message.SOAPMessage, "envelope.xml", "application/soap+xml"))
                 ' an encrypted payload travels only inside the envelope
                 If message.SOAPPayload IsNot Nothing AndAlso message.SecurityLevel <> MessageSecurityLevel.PayloadEncrypted AndAlso message.SecurityLevel <> MessageSecurityLevel.Full Then

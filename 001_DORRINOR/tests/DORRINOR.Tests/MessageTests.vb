@@ -4,7 +4,7 @@ Imports System.Security.Cryptography.X509Certificates
 Public Class MessageTests
 
     Friend Shared ReadOnly Dir As String = System.Windows.Forms.Application.StartupPath
-    Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestData")
+    Friend Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestData")
 
     Public Sub New()
         UseAgreement()
@@ -185,6 +185,15 @@ Public Class MessageTests
         Assert.True(got.HasErrors)
         Assert.Equal("m1@it-11111", got.RefToMessageId)
         Assert.Contains("EBMS:0004 Other: unknown order", got.ErrorDescription)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedPayloadIsSavedUnderItsInboxNumber()
+        Dim got = Received(Prepared(2).SOAPMessage.OuterXml)
+        DB.SaveMessage(got)
+        got.SavePayloadToDisk("\Inbox")
+        Assert.Equal("DORRINOR_it-11111_" & DB.GetReceivedMessageNumber(got.MessageId) & ".xml", got.Filename)
+        Assert.Contains("pencil", File.ReadAllText(Path.Combine(Dir, "Inbox", got.Filename)))
     End Sub
 
     <Fact>
