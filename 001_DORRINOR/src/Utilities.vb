@@ -18,7 +18,7 @@ Namespace Global.SharedComponents
                 errors = "No document to validate"
                 Return False
             End If
-            Dim tokens() As String = Split(Trim("" & schemaLocation))
+            Dim tokens() As String = ("" & schemaLocation).Split(New Char() {}, StringSplitOptions.RemoveEmptyEntries)
             Dim settings As New XmlReaderSettings
             settings.ValidationType = ValidationType.Schema
             Dim collected As String = ""

@@ -4,6 +4,7 @@ Imports System.Security.Cryptography.X509Certificates
 Public Class MessageTests
 
     Friend Shared ReadOnly Dir As String = System.Windows.Forms.Application.StartupPath
+    Shared certificatesInstalled As Boolean
     Friend Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestData")
 
     Public Sub New()
@@ -23,6 +24,8 @@ Public Class MessageTests
         File.Copy(Path.Combine(Data, "order.xsd"), Path.Combine(Dir, "schemas", "order.xsd"))
         File.Copy(Path.Combine(Data, "soap-envelope.xsd"), Path.Combine(Dir, "schemas", "soap-envelope.xsd"))
         ' Both parties' keys in the own store (My), their certificates in the partners' store.
+        If certificatesInstalled Then Return
+        certificatesInstalled = True
         For Each party In {"it-11111", "it-22222"}
             Dim pfx As String = Path.Combine(Data, party & ".pfx")
             Dim cert As New X509Certificate2(pfx, "", X509KeyStorageFlags.PersistKeySet)
