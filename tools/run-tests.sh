@@ -9,6 +9,7 @@ WORK=${DORRINOR_TEST_WORK:-/tmp/dorrinor-test}
 SQL_PORT=14330
 rm -rf "$WORK" TestResults; mkdir -p "$WORK"; chmod 755 "$WORK"
 export MONO_IOMAP=all
+export XDG_CONFIG_HOME="$WORK/config"   # keeps the test certificates out of the user's own Mono store
 
 dotnet build -c Release -o "$WORK/sqlserver" stubs/SqlServer/SqlServer.csproj >"$WORK/sqlserver-build.log" 2>&1 \
   || { cat "$WORK/sqlserver-build.log"; exit 1; }

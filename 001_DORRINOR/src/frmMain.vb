@@ -140,7 +140,7 @@ Partial Public Class Main
             ' Outbox untouched.
             If Microsoft.VisualBasic.Right(s, 4).ToLower = ".xml" Then
 
-                Dim fileName As String = Microsoft.VisualBasic.Right(s, s.Length - s.LastIndexOf("\") - 1)
+                Dim fileName As String = System.IO.Path.GetFileName(s)
 
                 'asks the user
                 If My.Settings.AskBeforeSend Then

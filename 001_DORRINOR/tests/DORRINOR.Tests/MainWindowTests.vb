@@ -37,6 +37,7 @@ Public Class MainWindowTests
 
     Shared Sub Start()
         UseLocalServers()
+        Sql("DELETE FROM EventConfig")
         For Each table In {"InBox", "SentBox"}
             For Each address In {"a@example.test", "b@example.test"}
                 Sql("INSERT INTO " & table & " (messageId, addressFrom, addressTo, sourceFilename) VALUES (@p0, @p1, @p1, 'seed.xml')", "seed-" & Guid.NewGuid().ToString("N"), address)
@@ -186,7 +187,7 @@ Public Class MainWindowTests
                                          row = Win.DS_InBox.InBox.Select("messageID = '" & messageId & "'").SingleOrDefault()
                                          Return row IsNot Nothing
                                      End Function), "message in the inbox grid")
-            Assert.True(CBool(row("ackSent")))
+            Assert.True(CBool(row("ackSent")), OnUi(Function() Win.txtLog.Text))
             Dim saved As String = Path.Combine(Dir, "Inbox", "DORRINOR_it-22222_" & row("ID") & ".xml")
             Assert.True(File.Exists(saved))
             WaitFor(Function() File.Exists(args), "receive post-process")
