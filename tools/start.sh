@@ -23,17 +23,20 @@ if ! kill -0 "$(cat "$DIR/sqlserver.pid" 2>/dev/null)" 2>/dev/null; then
 fi
 kill -0 "$(cat "$MAILDIR/smtpd.pid" 2>/dev/null)" 2>/dev/null || sh tools/mailsrv.sh start "$MAILDIR"
 
+# Mono's settings provider takes the defaults of all settings (user-scoped too) from the exe.config's
+# applicationSettings; what the user saves in Tools > Options goes to the user.config under XDG_DATA_HOME,
+# one per instance folder.
 setting() { printf '      <setting name="%s" serializeAs="String"><value>%s</value></setting>\n' "$1" "$2"; }
 {
   cat <<XML
 <?xml version="1.0" encoding="utf-8"?>
 <configuration>
   <configSections>
-    <sectionGroup name="userSettings" type="System.Configuration.UserSettingsGroup, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089">
-      <section name="DORRINOR.My.MySettings" type="System.Configuration.ClientSettingsSection, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089" allowExeDefinition="MachineToLocalUser" requirePermission="false" />
+    <sectionGroup name="applicationSettings" type="System.Configuration.ApplicationSettingsGroup, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089">
+      <section name="DORRINOR.My.MySettings" type="System.Configuration.ClientSettingsSection, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089" requirePermission="false" />
     </sectionGroup>
   </configSections>
-  <userSettings>
+  <applicationSettings>
     <DORRINOR.My.MySettings>
 XML
   setting MSH2ConnectionStringUserOverride "Data Source=127.0.0.1,$SQL_PORT;Initial Catalog=DORRINOR;User ID=sa;Password=Dorrinor#Local1;Encrypt=False"
@@ -42,8 +45,9 @@ XML
   setting SMTP_Host 127.0.0.1; setting SMTP_Port 2525; setting SMTP_Enable_SSL False
   setting POP_Host 127.0.0.1; setting POP_Port 2110; setting POP_Enable_SSL False
   setting POP_Username "$MAILUSER"; setting POP_Password "secret${MAILUSER#user}"
-  printf '    </DORRINOR.My.MySettings>\n  </userSettings>\n</configuration>\n'
+  printf '    </DORRINOR.My.MySettings>\n  </applicationSettings>\n</configuration>\n'
 } > "$DIR/DORRINOR.exe.config"
 
 cd "$DIR"
+export XDG_DATA_HOME="$DIR/userdata"
 if [ -n "${DISPLAY:-}" ]; then exec mono DORRINOR.exe; else exec xvfb-run -a mono DORRINOR.exe; fi
