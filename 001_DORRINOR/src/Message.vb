@@ -173,14 +173,18 @@ Namespace Global.SharedComponents
         ''' </summary>
         Public Sub SavePayloadToDisk(ByVal folder As String)
             MessageNumber = DB.GetReceivedMessageNumber(MessageId)
-            Filename = "DORRINOR_" & PartyIdFrom & "_" & MessageNumber & ".xml"
+            Filename = InboxFilename()
             SOAPPayload.Save(Application.StartupPath & folder & "\" & Filename)
         End Sub
 
         ''' <summary>Writes the envelope, named as SavePayloadToDisk names the payload.</summary>
         Public Sub SaveSOAPMessageToDisk(ByVal folder As String)
-            SOAPMessage.Save(Application.StartupPath & folder & "\DORRINOR_" & PartyIdFrom & "_" & MessageNumber & ".xml")
+            SOAPMessage.Save(Application.StartupPath & folder & "\" & InboxFilename())
         End Sub
+
+        Private Function InboxFilename() As String
+            Return "DORRINOR_" & PartyIdFrom & "_" & MessageNumber & ".xml"
+        End Function
 
         Public Property MessageId As String
         Public Property MessageNumber As Integer
