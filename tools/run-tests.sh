@@ -10,6 +10,7 @@ SQL_PORT=14330
 rm -rf "$WORK" TestResults; mkdir -p "$WORK"; chmod 755 "$WORK"
 export MONO_IOMAP=all
 export XDG_CONFIG_HOME="$WORK/config"   # keeps the test certificates out of the user's own Mono store
+export XDG_DATA_HOME="$WORK/data"       # and the tests' saved settings (user.config) out of the user's own
 
 dotnet build -c Release -o "$WORK/sqlserver" stubs/SqlServer/SqlServer.csproj >"$WORK/sqlserver-build.log" 2>&1 \
   || { cat "$WORK/sqlserver-build.log"; exit 1; }

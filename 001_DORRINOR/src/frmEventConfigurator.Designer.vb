@@ -397,6 +397,8 @@ Partial Class frmEventConfigurator
         '
         Me.EventConfigDataGridView.AccessibleDescription = Nothing
         Me.EventConfigDataGridView.AccessibleName = Nothing
+        ' Rules are added with the navigator's Add button: Mono's grid fails on its own new row.
+        Me.EventConfigDataGridView.AllowUserToAddRows = False
         resources.ApplyResources(Me.EventConfigDataGridView, "EventConfigDataGridView")
         Me.EventConfigDataGridView.AutoGenerateColumns = False
         Me.EventConfigDataGridView.BackgroundImage = Nothing

@@ -31,6 +31,8 @@ Public Class frmEventConfigurator
     Private Sub SaveConfiguration(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EventConfigBindingNavigatorSaveItem.Click
 
         'salvo la configurazione da database
+        ' Mono's ContainerControl.Validate does not commit the cell being edited: the grid does it.
+        Me.EventConfigDataGridView.EndEdit()
         Me.Validate()
         ' validGrid is set by RowValidating, which Validate above can trigger for the current row.
         If Not validGrid Then

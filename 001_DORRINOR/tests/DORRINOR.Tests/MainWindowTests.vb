@@ -246,6 +246,34 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EventConfiguratorSavesAnAddedRuleWithTheCellStillInEdit()
+        Dim tag As String = Guid.NewGuid().ToString("N")
+        Try
+            OnUi(Sub()
+                     Using frm As New frmEventConfigurator
+                         frm.Show()
+                         frm.BindingNavigatorAddNewItem.PerformClick()
+                         Dim grid As DataGridView = frm.EventConfigDataGridView
+                         Dim row As DataGridViewRow = grid.Rows(frm.EventConfigBindingSource.Position)
+                         row.Cells("colEnabled").Value = True
+                         row.Cells("colName").Value = tag
+                         row.Cells("colEventType").Value = "MessageSent_Success"
+                         row.Cells("colActionType").Value = "SendMail"
+                         row.Cells("colMainArgument").Value = "t.txt"
+                         grid.CurrentCell = row.Cells("colOtherArguments")
+                         grid.BeginEdit(True)
+                         grid.EditingControl.Text = "user2@example.test"
+                         frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                     End Using
+                 End Sub)
+            Assert.Equal("user2@example.test", Sql("SELECT OtherArguments FROM EventConfig WHERE Name = @p0", tag))
+            Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM EventConfig WHERE Name = @p0 AND Enabled = 1 AND EventType = 'MessageSent_Success' AND ActionType = 'SendMail' AND MainArgument = 't.txt'", tag)))
+        Finally
+            Sql("DELETE FROM EventConfig WHERE Name = @p0", tag)
+        End Try
+    End Sub
+
     ''' <summary>Picks entry index of an auto-filter column's header drop-down, as a click on its button does.</summary>
     Shared Sub Filter(ByVal grid As DataGridView, ByVal column As DataGridViewColumn, ByVal index As Integer)
         Dim click As New DataGridViewCellMouseEventArgs(column.Index, -1, column.Width - 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))

@@ -26,6 +26,9 @@ Public Class ScreenTests
             End Using
             Settings.Reload()
             Assert.Equal(host, Settings.SMTP_Host)
+            ' untouched settings keep their defaults through the save
+            Assert.Equal(Settings.Properties("NS_tp").DefaultValue, Settings.NS_tp)
+            Assert.Equal(10, Settings.AutoCheck_Time)
         Finally
             Settings.Reset()
             UseLocalServers()
