@@ -28,6 +28,11 @@ Public Class frmEventConfigurator
         End If
     End Sub
 
+    Private Sub EventConfigBindingSource_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles EventConfigBindingSource.ListChanged
+        ' Mono's grid adds a row for each ItemAdded, also for the one that commits a new row: rebuilding its rows drops the extra one.
+        If EventConfigDataGridView.RowCount > EventConfigBindingSource.Count Then EventConfigBindingSource.ResetBindings(False)
+    End Sub
+
     Private Sub SaveConfiguration(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EventConfigBindingNavigatorSaveItem.Click
 
         'salvo la configurazione da database

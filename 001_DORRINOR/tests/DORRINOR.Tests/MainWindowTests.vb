@@ -265,6 +265,7 @@ Public Class MainWindowTests
                          grid.BeginEdit(True)
                          grid.EditingControl.Text = "user2@example.test"
                          frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                         Assert.Equal(frm.EventConfigBindingSource.Count, grid.RowCount)
                      End Using
                  End Sub)
             Assert.Equal("user2@example.test", Sql("SELECT OtherArguments FROM EventConfig WHERE Name = @p0", tag))
