@@ -39,6 +39,8 @@ Public Class frmEventConfigurator
         ' Mono's ContainerControl.Validate does not commit the cell being edited: the grid does it.
         Me.EventConfigDataGridView.EndEdit()
         Me.Validate()
+        ' Mono's grid never raises RowValidating: its check runs here for the current row.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Me.EventConfigDataGridView.CurrentRow IsNot Nothing Then EventConfigDataGridView_RowValidating(Me.EventConfigDataGridView, New DataGridViewCellCancelEventArgs(0, Me.EventConfigDataGridView.CurrentRow.Index))
         ' validGrid is set by RowValidating, which Validate above can trigger for the current row.
         If Not validGrid Then
             'la griglia non è valida, non salvo nulla

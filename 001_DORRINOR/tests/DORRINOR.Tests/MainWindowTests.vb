@@ -275,6 +275,37 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EventConfiguratorWarnsOfBlankColumnsAndSavesTheRuleOnceCompleted()
+        Dim tag As String = Guid.NewGuid().ToString("N")
+        Try
+            OnUi(Sub()
+                     Using frm As New frmEventConfigurator
+                         frm.Show()
+                         frm.BindingNavigatorAddNewItem.PerformClick()
+                         Dim grid As DataGridView = frm.EventConfigDataGridView
+                         Dim row As DataGridViewRow = grid.Rows(frm.EventConfigBindingSource.Position)
+                         grid.CurrentCell = row.Cells("colName")
+                         grid.BeginEdit(True)
+                         grid.EditingControl.Text = tag
+                         frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                         Assert.Contains(Boxes, Function(b) b.Contains("WARNING: column ""Event"" can't be left blank!"))
+                         Assert.Contains("Grid is not valid, can't save", Boxes)
+                         Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM EventConfig WHERE Name = @p0", tag)))
+                         row.Cells("colEnabled").Value = True
+                         row.Cells("colEventType").Value = "MessageSent_Success"
+                         row.Cells("colActionType").Value = "SendMail"
+                         row.Cells("colMainArgument").Value = "t.txt"
+                         row.Cells("colOtherArguments").Value = "user2@example.test"
+                         frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                     End Using
+                 End Sub)
+            Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM EventConfig WHERE Name = @p0 AND EventType = 'MessageSent_Success'", tag)))
+        Finally
+            Sql("DELETE FROM EventConfig WHERE Name = @p0", tag)
+        End Try
+    End Sub
+
     ''' <summary>Picks entry index of an auto-filter column's header drop-down, as a click on its button does.</summary>
     Shared Sub Filter(ByVal grid As DataGridView, ByVal column As DataGridViewColumn, ByVal index As Integer)
         Dim click As New DataGridViewCellMouseEventArgs(column.Index, -1, column.Width - 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
