@@ -39,8 +39,12 @@ Public Class frmEventConfigurator
         ' Mono's ContainerControl.Validate does not commit the cell being edited: the grid does it.
         Me.EventConfigDataGridView.EndEdit()
         Me.Validate()
-        ' Mono's grid never raises RowValidating: its check runs here for the current row.
-        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Me.EventConfigDataGridView.CurrentRow IsNot Nothing Then EventConfigDataGridView_RowValidating(Me.EventConfigDataGridView, New DataGridViewCellCancelEventArgs(0, Me.EventConfigDataGridView.CurrentRow.Index))
+        ' Mono's grid never raises RowValidating: its check runs here for the current row, and with
+        ' no row left (the incomplete one deleted) nothing is invalid.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            validGrid = True
+            If Me.EventConfigDataGridView.CurrentRow IsNot Nothing Then EventConfigDataGridView_RowValidating(Me.EventConfigDataGridView, New DataGridViewCellCancelEventArgs(0, Me.EventConfigDataGridView.CurrentRow.Index))
+        End If
         ' validGrid is set by RowValidating, which Validate above can trigger for the current row.
         If Not validGrid Then
             'la griglia non è valida, non salvo nulla

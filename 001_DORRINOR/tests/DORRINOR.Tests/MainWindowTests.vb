@@ -276,7 +276,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub EventConfiguratorWarnsOfBlankColumnsAndSavesTheRuleOnceCompleted()
+    Public Sub EventConfiguratorRefusesARuleWithBlankColumnsUntilItIsCompletedOrDeleted()
         Dim tag As String = Guid.NewGuid().ToString("N")
         Try
             OnUi(Sub()
@@ -292,6 +292,14 @@ Public Class MainWindowTests
                          Assert.Contains(Boxes, Function(b) b.Contains("WARNING: column ""Event"" can't be left blank!"))
                          Assert.Contains("Grid is not valid, can't save", Boxes)
                          Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM EventConfig WHERE Name = @p0", tag)))
+                         Dim shown As Integer = Boxes.Count
+                         frm.BindingNavigatorDeleteItem.PerformClick()
+                         frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                         Assert.Equal(shown, Boxes.Count)
+                         frm.BindingNavigatorAddNewItem.PerformClick()
+                         row = grid.Rows(frm.EventConfigBindingSource.Position)
+                         grid.CurrentCell = row.Cells("colName")
+                         row.Cells("colName").Value = tag
                          row.Cells("colEnabled").Value = True
                          row.Cells("colEventType").Value = "MessageSent_Success"
                          row.Cells("colActionType").Value = "SendMail"
