@@ -99,19 +99,6 @@ Namespace DS_LogsTableAdapters
             End Set
         End Property
 
-        Friend ReadOnly Property Connection() As Global.System.Data.SqlClient.SqlConnection
-            Get
-                Return Me.Adapter.SelectCommand.Connection
-            End Get
-        End Property
-
-        Friend WriteOnly Property Transaction() As Global.System.Data.SqlClient.SqlTransaction
-            Set
-                Me.Adapter.InsertCommand.Transaction = value
-                Me.Adapter.DeleteCommand.Transaction = value
-            End Set
-        End Property
-
         Private Sub InitAdapter()
             Dim connection As New Global.System.Data.SqlClient.SqlConnection(Global.DORRINOR.My.MySettings.Default.MSH2ConnectionString)
             Me._adapter = New Global.System.Data.SqlClient.SqlDataAdapter("SELECT logID, dateTime, entryType, caller, message FROM Logs", connection)
@@ -120,8 +107,6 @@ Namespace DS_LogsTableAdapters
             Me._adapter.InsertCommand.Parameters.Add("@entryType", Global.System.Data.SqlDbType.NVarChar, 50, "entryType")
             Me._adapter.InsertCommand.Parameters.Add("@caller", Global.System.Data.SqlDbType.NVarChar, 255, "caller")
             Me._adapter.InsertCommand.Parameters.Add("@message", Global.System.Data.SqlDbType.NVarChar, -1, "message")
-            Me._adapter.DeleteCommand = New Global.System.Data.SqlClient.SqlCommand("DELETE FROM Logs WHERE logID = @Original_logID", connection)
-            Me._adapter.DeleteCommand.Parameters.Add("@Original_logID", Global.System.Data.SqlDbType.Int, 0, "logID").SourceVersion = Global.System.Data.DataRowVersion.Original
         End Sub
 
         Public Overridable Function Fill(ByVal dataTable As DS_Logs.LogsDataTable) As Integer
@@ -129,10 +114,6 @@ Namespace DS_LogsTableAdapters
                 dataTable.Clear
             End If
             Return Me.Adapter.Fill(dataTable)
-        End Function
-
-        Public Overridable Function Update(ByVal dataRows() As Global.System.Data.DataRow) As Integer
-            Return Me.Adapter.Update(dataRows)
         End Function
 
         Public Overridable Function Insert(ByVal dateTime As Date, ByVal entryType As String, ByVal caller As String, ByVal message As String) As Integer
@@ -151,7 +132,7 @@ Namespace DS_LogsTableAdapters
     End Class
 
     '''<summary>
-    '''Saves the changes of a DS_Logs in one transaction, in the order UpdateOrder names.
+    '''The log viewer's designer sets these properties; the viewer saves nothing.
     '''</summary>
     Public Class TableAdapterManager
         Inherits Global.System.ComponentModel.Component
@@ -167,34 +148,6 @@ Namespace DS_LogsTableAdapters
         Public Property UpdateOrder As UpdateOrderOption
 
         Public Property LogsTableAdapter As LogsTableAdapter
-
-        Public Overridable Function UpdateAll(ByVal dataSet As DS_Logs) As Integer
-            Dim connection As Global.System.Data.SqlClient.SqlConnection = Me.LogsTableAdapter.Connection
-            Dim states() As Global.System.Data.DataViewRowState = {Global.System.Data.DataViewRowState.Added, Global.System.Data.DataViewRowState.ModifiedCurrent, Global.System.Data.DataViewRowState.Deleted}
-            If (Me.UpdateOrder = UpdateOrderOption.UpdateInsertDelete) Then
-                states = New Global.System.Data.DataViewRowState() {Global.System.Data.DataViewRowState.ModifiedCurrent, Global.System.Data.DataViewRowState.Added, Global.System.Data.DataViewRowState.Deleted}
-            End If
-            Dim result As Integer = 0
-            connection.Open
-            Dim transaction As Global.System.Data.SqlClient.SqlTransaction = connection.BeginTransaction
-            Try
-                Me.LogsTableAdapter.Transaction = transaction
-                For Each state As Global.System.Data.DataViewRowState In states
-                    Dim rows() As Global.System.Data.DataRow = dataSet.Logs.Select(Nothing, Nothing, state)
-                    If (rows.Length > 0) Then
-                        result = (result + Me.LogsTableAdapter.Update(rows))
-                    End If
-                Next
-                transaction.Commit
-            Catch
-                transaction.Rollback
-                Throw
-            Finally
-                Me.LogsTableAdapter.Transaction = Nothing
-                connection.Close
-            End Try
-            Return result
-        End Function
     End Class
 
 End Namespace
