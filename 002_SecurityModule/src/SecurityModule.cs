@@ -238,9 +238,9 @@ namespace SecurityModule
             if (parentElement != null && parentElement.ChildNodes.Count > 0)
             {
                 int i;
-                for (i = 0; parentElement.ChildNodes[i].NodeType == XmlNodeType.ProcessingInstruction; i++) ;
+                for (i = 0; i < parentElement.ChildNodes.Count && parentElement.ChildNodes[i].NodeType != XmlNodeType.Element; i++) ;
                 {
-                    elementToCrypt = (XmlElement)parentElement.ChildNodes[i];
+                    elementToCrypt = parentElement.ChildNodes[i] as XmlElement;
                 }
             }
 
@@ -423,7 +423,7 @@ namespace SecurityModule
                 if (bCert != null)
                 {
                     objectId = new X509Certificate2(bCert);
-                    objectId = FindCertBySubjectName(objectId.SubjectName.Name, sName, StoreLocation.CurrentUser);
+                    objectId = FindCertBySubjectName(objectId.SubjectName.Name, sName, StoreLocation.CurrentUser, objectId.Thumbprint);
                 }
             }
             catch (CryptographicException ex)
@@ -433,7 +433,7 @@ namespace SecurityModule
             return objectId;
         }
 
-        private static X509Certificate2 FindCertBySubjectName(string dnSubject, StoreName sName, StoreLocation sLocation)
+        private static X509Certificate2 FindCertBySubjectName(string dnSubject, StoreName sName, StoreLocation sLocation, string thumbprint = null)
         {
             bool isEquals;
             X509Certificate2 objectId = null;
@@ -446,8 +446,8 @@ namespace SecurityModule
                 for (int i = 0; (i < certs.Count) && !isEquals; i++)
                 {
                     objectId = certs[i];
-                    // Subject.Name ~ DN pour le certificat
-                    isEquals = (string.Compare(objectId.SubjectName.Name.ToString(), dnSubject) == 0);
+                    // Subject.Name ~ DN pour le certificat; with a thumbprint, only that very certificate
+                    isEquals = (string.Compare(objectId.SubjectName.Name.ToString(), dnSubject) == 0) && (thumbprint == null || objectId.Thumbprint == thumbprint);
                 }
                 // don't want to return the certificate if the CN have not been identified in the different stores
                 if (!isEquals)

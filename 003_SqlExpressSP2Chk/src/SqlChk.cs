@@ -67,8 +67,8 @@ namespace SqlExpressSP2Chk
             //reg key is HKLM\SOFTWARE\Microsoft\Microsoft SQL Server\SQLEXPRESS\MSSQLServer\CurrentVersion
             try
             {
-                RegistryKey key = Registry.LocalMachine.OpenSubKey(@"SOFTWARE\Microsoft\Microsoft SQL Server\SQLEXPRESS\MSSQLServer\CurrentVersion");
-                version = key.GetValue("CurrentVersion").ToString();
+                using (RegistryKey key = Registry.LocalMachine.OpenSubKey(@"SOFTWARE\Microsoft\Microsoft SQL Server\SQLEXPRESS\MSSQLServer\CurrentVersion"))
+                    version = key.GetValue("CurrentVersion").ToString();
             }
             catch
             {
@@ -79,16 +79,15 @@ namespace SqlExpressSP2Chk
         {
             bool doesExist = false;
             RegistryKey keyLocalMachine = Registry.LocalMachine;
-            RegistryKey key = keyLocalMachine.OpenSubKey(keyName);
-
-            // Retrieve an array of string that contain all the subkey names.
-            String[] subKeyNames = key.GetSubKeyNames();
+            String[] subKeyNames;
+            using (RegistryKey key = keyLocalMachine.OpenSubKey(keyName))
+                // Retrieve an array of string that contain all the subkey names (none when the key is missing).
+                subKeyNames = key?.GetSubKeyNames() ?? new String[0];
 
             foreach (String keyResult in subKeyNames)
             {
-                // The name must match exactly, including case. A name that differs only in case is
-                // counted as absent.
-                if (keyResult == subKeyName)
+                // Registry names are case-insensitive, so a name that differs only in case matches.
+                if (string.Equals(keyResult, subKeyName, StringComparison.OrdinalIgnoreCase))
                 {
                     doesExist = true;
                 }

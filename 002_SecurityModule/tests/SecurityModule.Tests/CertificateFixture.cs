@@ -15,6 +15,7 @@ namespace SecurityModule.Tests
         readonly string dir = Path.Combine(Path.GetTempPath(), "SecurityModule.Tests." + Guid.NewGuid().ToString("N"));
         public readonly X509Certificate2 Certificate;
         public readonly X509Certificate2 PublicCertificate;
+        public readonly X509Certificate2 RenewedCertificate;   // same subject, another key
 
         public CertificateFixture()
         {
@@ -23,6 +24,8 @@ namespace SecurityModule.Tests
             Openssl("pkcs12 -export -inkey key.pem -in cert.pem -out cert.pfx -passout pass:test -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1");
             Certificate = new X509Certificate2(Path.Combine(dir, "cert.pfx"), "test");
             PublicCertificate = new X509Certificate2(Certificate.RawData);
+            Openssl("req -x509 -newkey rsa:2048 -nodes -days 2 -subj /CN=SecurityModule.Tests -keyout renewed.pem -out renewed.pem");
+            RenewedCertificate = new X509Certificate2(Path.Combine(dir, "renewed.pem"));
         }
 
         void Openssl(string arguments)

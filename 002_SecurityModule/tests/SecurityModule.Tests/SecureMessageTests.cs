@@ -12,11 +12,13 @@ namespace SecurityModule.Tests
             + "<env:Body><m:Order xmlns:m=\"urn:example:order\">42</m:Order></env:Body></env:Envelope>";
         readonly X509Certificate2 cert;
         readonly X509Certificate2 publicCert;
+        readonly X509Certificate2 renewedCert;
 
         public SecureMessageTests(CertificateFixture fixture)
         {
             cert = fixture.Certificate;
             publicCert = fixture.PublicCertificate;
+            renewedCert = fixture.RenewedCertificate;
         }
 
         static XmlDocument Message(string xml = Envelope)
@@ -50,6 +52,34 @@ namespace SecurityModule.Tests
 
             SecureMessage.Decrypt(ref doc, cert);
             Assert.Equal(Envelope, doc.OuterXml);
+
+            // the payload is the body's first element, after a comment too
+            string commented = Envelope.Replace("<env:Body>", "<env:Body><!-- order -->");
+            doc = Message(commented);
+            SecureMessage.Encrypt(ref doc, publicCert);
+            Assert.DoesNotContain("Order", doc.OuterXml);
+            SecureMessage.Decrypt(ref doc, cert);
+            Assert.Equal(commented, doc.OuterXml);
+        }
+
+        [Fact]
+        public void CertificateFoundByBase64IsThatOneAmongStoredOnesWithTheSameSubject()
+        {
+            X509Store store = new X509Store(StoreName.TrustedPeople, StoreLocation.CurrentUser);
+            store.Open(OpenFlags.ReadWrite);
+            store.Add(publicCert);
+            store.Add(renewedCert);
+            try
+            {
+                foreach (X509Certificate2 wanted in new[] { publicCert, renewedCert })
+                    Assert.Equal(wanted.Thumbprint, SecureMessage.FindPartnerCertByBase64String(Convert.ToBase64String(wanted.RawData)).Thumbprint);
+            }
+            finally
+            {
+                store.Remove(publicCert);
+                store.Remove(renewedCert);
+                store.Close();
+            }
         }
 
         [Fact]

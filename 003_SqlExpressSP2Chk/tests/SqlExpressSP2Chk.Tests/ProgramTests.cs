@@ -29,6 +29,7 @@ namespace SqlExpressSP2Chk.Tests
         [Fact]
         public void MainReturnsTheServicePackOfTheSeededSqlExpress()
         {
+            Assert.Equal(0, Program.Main());   // an empty registry: not even SOFTWARE\Microsoft
             Registry.LocalMachine.CreateSubKey(Server).Close();
             Assert.Equal(0, Program.Main());
 
