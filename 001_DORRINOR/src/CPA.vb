@@ -63,7 +63,7 @@ Public Class CPA
                 ' Careful! Ignore the path and extension to compare
                 CPAFile = System.IO.Path.GetFileName(CPAFile)
                 ' Do we have an agreement between this two partners?
-                If Left(CPAFile, Len(CPAFile) - Len("0000-00-00.xml")) = Left(CPA, Len(CPAFile) - Len("0000-00-00.xml")) Then
+                If Len(CPAFile) >= Len("0000-00-00.xml") AndAlso Left(CPAFile, Len(CPAFile) - Len("0000-00-00.xml")) = Left(CPA, Len(CPAFile) - Len("0000-00-00.xml")) Then
                     ' Yes, is this agreement more recent? Note that CPA files must be date with the ISO 8601 convention
                     ' aka YYYY-MM-DD
                     If String.Compare(CPAFile, CPA) > 0 Then
@@ -278,6 +278,7 @@ Public Class CPA
                 Logger.AddEntry(LogEntryType.SystemWarning, pkg)
             End If
 
+            bta = ""
             Try
                 ' The receiver's CanReceive binding for the same state decides the channel, and
                 ' from it the transport and address.
@@ -340,7 +341,8 @@ Public Class CPA
             mshNSMgr.AddNamespace("SOAP", My.Settings.NS_SOAP)
             mshNSMgr.AddNamespace("S12", My.Settings.NS_SOAP)
             mshNSMgr.AddNamespace("xsi", My.Settings.NS_xsi)
-            envSchema = Trim(message.SOAPMessage.SelectSingleNode("//SOAP:Envelope/@xsi:schemaLocation", mshNSMgr).Value)
+            ' An envelope without schemaLocation names no schema, and is found not valid.
+            envSchema = Trim(message.SOAPMessage.SelectSingleNode("//SOAP:Envelope/@xsi:schemaLocation", mshNSMgr)?.Value)
             ' Since the envelope default namespace is needed here, and since it could
             ' be the SOAP default namespace (for MSH messages without payloads), the schemaLocation
             ' attribute is used and its first URN evaluated.
@@ -565,7 +567,7 @@ Public Class CPA
         For Each CPAFile As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\CPA\")
             ' We only consider XML files
             If System.IO.Path.GetExtension(CPAFile).EndsWith(".xml") = True _
-                        AndAlso CPAFile.IndexOf(My.Settings.MyPartyID) > 0 Then
+                        AndAlso CPAFile.IndexOf(My.Settings.MyPartyID) > 0 AndAlso System.IO.Path.GetFileName(CPAFile).Length >= 19 Then
                 CPAFile = System.IO.Path.GetFileName(CPAFile)
                 ' Skips "CPA_" (4 characters) and drops "_yyyy-mm-dd.xml" (15 characters), 19 in
                 ' all. "CPA_A_B_yyyy-mm-dd.xml" (22 characters) gives "A_B".
@@ -577,9 +579,9 @@ Public Class CPA
                     ' Party IDs must not contain "_" or the split gives wrong names. A name with
                     ' no "_" throws on t(1) and is silently skipped.
                     t = CPAFile.Split("_"c)
-                    ' The own party is excluded, and each partner is added once.
-                    If t(0) <> My.Settings.MyPartyID And Not p.Contains(t(0)) Then p.Add(t(0))
-                    If t(1) <> My.Settings.MyPartyID And Not p.Contains(t(1)) Then p.Add(t(1))
+                    ' Only agreements of the own party count: the other party is added, each once.
+                    If t(1) = My.Settings.MyPartyID And Not p.Contains(t(0)) Then p.Add(t(0))
+                    If t(0) = My.Settings.MyPartyID And Not p.Contains(t(1)) Then p.Add(t(1))
                 Catch
                 End Try
             End If
@@ -622,7 +624,7 @@ Public Class CPA
                 ' Careful! Ignore the path and extension to compare
                 tF = System.IO.Path.GetFileName(tF)
                 ' Do we have an agreement between this two partners?
-                If Left(tF, Len(tF) - Len("0000-00-00.xml")) = Left(t, Len(tF) - Len("0000-00-00.xml")) Then
+                If Len(tF) >= Len("0000-00-00.xml") AndAlso Left(tF, Len(tF) - Len("0000-00-00.xml")) = Left(t, Len(tF) - Len("0000-00-00.xml")) Then
                     ' Yes, is this agreement more recent? Note that CPA files must be date with the ISO 8601 convention
                     ' aka YYYY-MM-DD
                     If String.Compare(tF, t) > 0 Then

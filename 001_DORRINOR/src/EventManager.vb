@@ -69,10 +69,10 @@ Public MustInherit Class EventManager
         For Each match In matches
             currValue = match.Groups(1).Value
             Try
-                ' Enum.Parse ignores case and also accepts numeric strings, so "3" counts as a
-                ' valid token. The first name that fails stops the scan. Text with no tokens
+                ' Only a token name written exactly as Detokenize replaces it is valid (no other
+                ' case, no number). The first name that fails stops the scan. Text with no tokens
                 ' returns True.
-                System.Enum.Parse(GetType(Tokens), currValue, True)
+                If Not System.Enum.IsDefined(GetType(Tokens), currValue) Then Throw New ArgumentException(currValue)
             Catch ex As Exception
                 result = False
                 Exit For
@@ -178,13 +178,14 @@ Public MustInherit Class EventManager
                                     ' The subject is taken from the template file name. It is the
                                     ' text between the first "_" and the last ".". Example:
                                     ' "42_Ack received.txt" has "_" at 2 and "." at 15, giving
-                                    ' Substring(3, 12) = "Ack received". A "_" at index 0 or a "."
-                                    ' at index 0 matches no branch and leaves "DORRINOR Event".
+                                    ' Substring(3, 12) = "Ack received". A "_" at index 0, a "." at
+                                    ' index 0 or a "_" after the last "." matches no branch and
+                                    ' leaves "DORRINOR Event".
                                     Dim EmailTemplate As String = System.IO.Path.GetFileName(action.MainArgument)
                                     Dim EmailSubject As String = "DORRINOR Event"
                                     Dim firstIndexOf_ As Object = EmailTemplate.IndexOf("_")
                                     Dim lastIndexOf__ As Object = EmailTemplate.LastIndexOf(".")
-                                    If firstIndexOf_ > 0 And lastIndexOf__ > 0 Then
+                                    If firstIndexOf_ > 0 And lastIndexOf__ > firstIndexOf_ Then
                                         EmailSubject = EmailTemplate.Substring(firstIndexOf_ + 1, lastIndexOf__ - firstIndexOf_ - 1)
                                     ElseIf firstIndexOf_ < 0 And lastIndexOf__ > 0 Then
                                         EmailSubject = EmailTemplate.Substring(0, lastIndexOf__)
@@ -220,8 +221,12 @@ Public MustInherit Class EventManager
                                     Catch exc As Exception
                                         Logger.AddEntry(LogEntryType.Error, "ERROR sending email to """ & action.OtherArguments & """ in response to the event " & sender.ToString & ".")
                                         ' Rethrowing leaves the loop, so later actions for this
-                                        ' event do not run.
+                                        ' event do not run; the handlers are attached again first.
+                                        StartListening()
                                         Throw exc
+                                    Finally
+                                        msg.Dispose()
+                                        smtpserver.Dispose()
                                     End Try
                                 End If
                         End Select
@@ -285,30 +290,34 @@ Public MustInherit Class EventManager
         Else
             Dim msg As Message = CType(arg, MSH2EventArgs).MSH2Message
             Dim sbFullPath As String
-            text = Replace(text, My.Settings.Token_DelimiterStart & "MyPartyID" & My.Settings.Token_DelimiterEnd, My.Settings.MyPartyID)
-            text = Replace(text, My.Settings.Token_DelimiterStart & "DateTimeISO" & My.Settings.Token_DelimiterEnd, DateToISO8601(Now.ToUniversalTime))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "MSH2Folder" & My.Settings.Token_DelimiterEnd, Application.StartupPath)
-            text = Replace(text, My.Settings.Token_DelimiterStart & "EventName" & My.Settings.Token_DelimiterEnd, raisedEvent.ToString)
-            text = Replace(text, My.Settings.Token_DelimiterStart & "SenderPartyID" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.PartyIdFrom, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "SenderAddress" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.AddressFrom, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "RecvPartyID" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.PartyIdTo, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "RecvAddress" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.AddressTo, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "MessageID" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.MessageId, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "MsgNumber" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.MessageNumber, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "RefMessageID" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.RefToMessageId, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "ConversationID" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.ConversationId, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "PayloadDesc" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.PayloadDescription, asArguments))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "BusinessState" & My.Settings.Token_DelimiterEnd, EncodeValue(msg.BusinessState, asArguments))
+            ' Each token's value is looked up and all markers are replaced in one pass at the end,
+            ' so a marker inside an inserted value (a message field) stays as it is.
+            Dim values As New Dictionary(Of String, String)
+            values(My.Settings.Token_DelimiterStart & "MyPartyID" & My.Settings.Token_DelimiterEnd) = My.Settings.MyPartyID
+            values(My.Settings.Token_DelimiterStart & "DateTimeISO" & My.Settings.Token_DelimiterEnd) = DateToISO8601(Now.ToUniversalTime)
+            values(My.Settings.Token_DelimiterStart & "MSH2Folder" & My.Settings.Token_DelimiterEnd) = Application.StartupPath
+            values(My.Settings.Token_DelimiterStart & "EventName" & My.Settings.Token_DelimiterEnd) = raisedEvent.ToString
+            values(My.Settings.Token_DelimiterStart & "SenderPartyID" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.PartyIdFrom, asArguments)
+            values(My.Settings.Token_DelimiterStart & "SenderAddress" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.AddressFrom, asArguments)
+            values(My.Settings.Token_DelimiterStart & "RecvPartyID" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.PartyIdTo, asArguments)
+            values(My.Settings.Token_DelimiterStart & "RecvAddress" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.AddressTo, asArguments)
+            values(My.Settings.Token_DelimiterStart & "MessageID" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.MessageId, asArguments)
+            values(My.Settings.Token_DelimiterStart & "MsgNumber" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.MessageNumber, asArguments)
+            values(My.Settings.Token_DelimiterStart & "RefMessageID" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.RefToMessageId, asArguments)
+            values(My.Settings.Token_DelimiterStart & "ConversationID" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.ConversationId, asArguments)
+            values(My.Settings.Token_DelimiterStart & "PayloadDesc" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.PayloadDescription, asArguments)
+            values(My.Settings.Token_DelimiterStart & "BusinessState" & My.Settings.Token_DelimiterEnd) = EncodeValue(msg.BusinessState, asArguments)
             ' In email text the file name is quoted only when it contains a space. Other message
             ' values are inserted raw.
-            text = Replace(text, My.Settings.Token_DelimiterStart & "DocFilename" & My.Settings.Token_DelimiterEnd, If(asArguments, QuoteArgument(msg.Filename), CStr(IIf(InStr(msg.Filename, " ") > 0, """", "") & msg.Filename & IIf(InStr(msg.Filename, " ") > 0, """", ""))))
-            text = Replace(text, My.Settings.Token_DelimiterStart & "AttachmentFname" & My.Settings.Token_DelimiterEnd, If(asArguments, QuoteArgument(arg.SavedFilename), CStr(IIf(InStr(arg.SavedFilename, " ") > 0, """", "") & arg.SavedFilename & IIf(InStr(arg.SavedFilename, " ") > 0, """", ""))))
+            values(My.Settings.Token_DelimiterStart & "DocFilename" & My.Settings.Token_DelimiterEnd) = If(asArguments, QuoteArgument(msg.Filename), CStr(IIf(InStr(msg.Filename, " ") > 0, """", "") & msg.Filename & IIf(InStr(msg.Filename, " ") > 0, """", "")))
+            values(My.Settings.Token_DelimiterStart & "AttachmentFname" & My.Settings.Token_DelimiterEnd) = If(asArguments, QuoteArgument(arg.SavedFilename), CStr(IIf(InStr(arg.SavedFilename, " ") > 0, """", "") & arg.SavedFilename & IIf(InStr(arg.SavedFilename, " ") > 0, """", "")))
             ' calcolo il path completo del file savebox
             sbFullPath = System.IO.Path.Combine(Application.StartupPath, IIf(msg.Direction = MessageDirection.Inbound, "InBox", "SentBox"))
             ' "" & msg.Filename turns Nothing into "", so Path.Combine gets no null argument.
             ' Without argument quoting, the full path is wrapped in quotes only when it contains a
             ' space.
-            text = Replace(text, My.Settings.Token_DelimiterStart & "FullDocFname" & My.Settings.Token_DelimiterEnd, If(asArguments, QuoteArgument(System.IO.Path.Combine(sbFullPath, "" & msg.Filename)), CStr(IIf(InStr(System.IO.Path.Combine(sbFullPath, "" & msg.Filename), " ") > 0, """", "") & System.IO.Path.Combine(sbFullPath, "" & msg.Filename) & IIf(InStr(System.IO.Path.Combine(sbFullPath, "" & msg.Filename), " ") > 0, """", ""))))
+            values(My.Settings.Token_DelimiterStart & "FullDocFname" & My.Settings.Token_DelimiterEnd) = If(asArguments, QuoteArgument(System.IO.Path.Combine(sbFullPath, "" & msg.Filename)), CStr(IIf(InStr(System.IO.Path.Combine(sbFullPath, "" & msg.Filename), " ") > 0, """", "") & System.IO.Path.Combine(sbFullPath, "" & msg.Filename) & IIf(InStr(System.IO.Path.Combine(sbFullPath, "" & msg.Filename), " ") > 0, """", "")))
+            text = System.Text.RegularExpressions.Regex.Replace(text, String.Join("|", New List(Of String)(values.Keys).ConvertAll(AddressOf System.Text.RegularExpressions.Regex.Escape)), Function(m) values(m.Value))
         End If
         Return text
     End Function
@@ -354,13 +363,13 @@ Public MustInherit Class EventManager
                     Try
                         Communication.Send(msg)
                     Catch ex As Exception
-                        ' On a failed send, both DB records for this message are cleared before
-                        ' rethrowing. The resend file stays in Resend because the delete below is
-                        ' not reached.
-                        DB.DeleteSentboxPlaceholder(MsgNum)
+                        ' On a failed send the wait for its ack is cleared; the SentBox row stays,
+                        ' it holds the message sent before. The resend file stays in Resend because
+                        ' the delete below is not reached. The watcher restarts as after the loop.
                         DB.RemoveWaitForAck(msg.MessageId)
                         Logger.AddEntry(LogEntryType.Error, "ERROR resending message: " & FileName)
-                        Throw ex
+                        Main.OutBoxFileSystemWatcher.EnableRaisingEvents = True
+                        Exit Sub
                     End Try
                     ' The regenerated file is removed only after Communication.Send returned.
                     My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\Resend\" & FileName)

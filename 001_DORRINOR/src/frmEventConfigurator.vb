@@ -78,13 +78,17 @@ Public Class frmEventConfigurator
         ' When the grid is invalid, closing is already cancelled and no save prompt is shown.
         If validGrid And modifiedGrid Then
             'la griglia è valida, ma non è stata salvata
+            Dim answer As MsgBoxResult = MsgBoxResult.No
             If My.Application.UICulture.Name = "en" Then
-                ' Only Yes saves; No and Cancel both let the form close without saving.
-                If MsgBox("Save before exiting?", MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel, Application.ProductName) = MsgBoxResult.Yes Then SaveConfiguration(Nothing, Nothing)
+                ' Yes saves, No closes without saving, Cancel keeps the form open.
+                answer = MsgBox("Save before exiting?", MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel, Application.ProductName)
             End If
             If My.Application.UICulture.Name = "it" Then
-                If MsgBox("Salvare prima di uscire?", MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel, Application.ProductName) = MsgBoxResult.Yes Then SaveConfiguration(Nothing, Nothing)
+                answer = MsgBox("Salvare prima di uscire?", MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel, Application.ProductName)
             End If
+            If answer = MsgBoxResult.Yes Then SaveConfiguration(Nothing, Nothing)
+            ' A refused save keeps the form open too, with the edits.
+            If answer = MsgBoxResult.Cancel Or Not validGrid Then e.Cancel = True
         End If
     End Sub
 
@@ -124,10 +128,12 @@ Public Class frmEventConfigurator
         Dim tmpPos As Integer = argTextBox.SelectionStart
 
         'abbondo se c'è una selezione
-        If argTextBox.SelectionLength > 0 Then argTextBox.SelectedText = tmpString
-
-        'inserisco nella posizione del cursore
-        If argTextBox.SelectionLength = 0 Then argTextBox.Text = argTextBox.Text.Insert(argTextBox.SelectionStart, tmpString)
+        If argTextBox.SelectionLength > 0 Then
+            argTextBox.SelectedText = tmpString
+        Else
+            'inserisco nella posizione del cursore
+            argTextBox.Text = argTextBox.Text.Insert(argTextBox.SelectionStart, tmpString)
+        End If
 
         'sposto il cursore alla fine del token
         If argTextBox.Text.Length >= tmpPos + tmpString.Length Then argTextBox.SelectionStart = tmpPos + tmpString.Length
@@ -180,8 +186,8 @@ Public Class frmEventConfigurator
             Dim aDialog As New OpenFileDialog()
             aDialog.Multiselect = False
             ' The cell holds an enum name as a string because the combo lists come from
-            ' Enum.GetNames. An empty cell falls to Case Else.
-            Select Case aRow.Cells("colActionType").Value
+            ' Enum.GetNames. An empty cell (database null) falls to Case Else.
+            Select Case Convert.ToString(aRow.Cells("colActionType").Value)
                 Case "ExecuteApplication"
                     aDialog.Filter = "Executable Files (*.EXE;*.COM;*.BAT;*.VBS;...)|*.EXE;*.COM;*.BAT;*.VBS;*.VBE;*.CMD;*.PL;*.WSH|All files|*.*"
                     aDialog.InitialDirectory = "C:\"
@@ -196,6 +202,7 @@ Public Class frmEventConfigurator
                 ' The path changes only on OK; cancelling the dialog keeps the old value.
                 aRow.Cells("colMainArgument").Value = aDialog.FileName
             End If
+            aDialog.Dispose()
         End If
     End Sub
 

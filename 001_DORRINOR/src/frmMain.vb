@@ -90,11 +90,12 @@ Partial Public Class Main
             If My.Application.UICulture.Name = "it" Then MsgBox("Errore nell'aggiornamento delle liste messaggi: " & ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
 
-        'sets watch and fire event for pending messages in OutBox folder
-        'in this way the Outbox file system watcher will pick up pending files
-        'and EventManager will send them.
+        'sets watch for new messages in OutBox folder: the Outbox file system watcher will pick
+        'them up and EventManager will send them. It raises no event for files already there,
+        'so pending messages are sent now.
         ' Path.Combine: the watcher takes its path as written (Mono maps no backslashes there)
         OutBoxFileSystemWatcher.Path = IO.Path.Combine(Application.StartupPath, "Outbox")
+        NewXmlFileDetected(Nothing, Nothing)
 
         'temp --------------------------------------
         tmrReliability.Enabled = True
@@ -533,6 +534,8 @@ Partial Public Class Main
         exportProcess.StartInfo.Arguments = My.Settings.ExportProcessArguments
 
         exportProcess.Start()
+        ' the program runs on; only this handle to it is released
+        exportProcess.Dispose()
 
     End Sub
 
@@ -563,11 +566,12 @@ Partial Public Class Main
                 Try
                     Communication.Send(m)
                 Catch ex As Exception
-                    'when exception deletes the placeholder
-                    DB.DeleteSentboxPlaceholder(item)
+                    'the SentBox row stays: it holds the message sent before
                     'if exception purgeWaitForAck
                     DB.RemoveWaitForAck(m.MessageId)
-                    Throw ex
+                    'restarts the Outbox watch, as after the loop
+                    OutBoxFileSystemWatcher.EnableRaisingEvents = True
+                    Exit Sub
                 End Try
 
                 ' The resend file is deleted only after Send returns.

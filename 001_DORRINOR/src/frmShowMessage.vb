@@ -34,7 +34,7 @@ Public Class frmShowMessage
 
             If My.Computer.FileSystem.FileExists(filename) = False Then
                 If MsgBox("Message """ & filename & """ does not exists in Inbox folder, do you want to recreate it from then database?", _
-                        MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, _
+                        MsgBoxStyle.Question Or MsgBoxStyle.YesNo, _
                         Application.ProductName) = MsgBoxResult.Yes Then
 
                     Try

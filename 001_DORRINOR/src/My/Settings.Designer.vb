@@ -316,7 +316,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://www.w3.org/1999/XMLSchema/instance")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.w3.org/2001/XMLSchema-instance")>  _
         Public Property NS_xsi() As String
             Get
                 Return CType(Me("NS_xsi"),String)

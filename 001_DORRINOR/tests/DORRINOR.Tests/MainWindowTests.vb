@@ -13,6 +13,8 @@ Public Class MainWindowTests
     Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TestData")
     Shared ReadOnly Boxes As New List(Of String)
     Shared ui As Control
+    Shared Pending As String
+    Shared PendingSentAtStart As Boolean
 
     ''' <summary>The default instance; only on the window's thread.</summary>
     Shared ReadOnly Property Win As Main
@@ -46,6 +48,9 @@ Public Class MainWindowTests
         For Each folder In {"Inbox", "Outbox", "Sentbox"}
             If Directory.Exists(Path.Combine(Dir, folder)) Then Directory.Delete(Path.Combine(Dir, folder), True)
         Next
+        UseAgreement()
+        Directory.CreateDirectory(Path.Combine(Dir, "Outbox"))
+        Pending = Outbox("it-22222")
         Dim ready As New Threading.ManualResetEvent(False)
         Dim th As New Threading.Thread(
             Sub()
@@ -54,8 +59,8 @@ Public Class MainWindowTests
                 ui.CreateControl()
                 Dim closer As New Timer With {.Interval = 100}
                 AddHandler closer.Tick, Sub()
-                                            For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
-                                                Boxes.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                                            For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" OrElse f.GetType().Name = "DialogForm").ToArray()
+                                                Boxes.Add(If(box.GetType().Name = "DialogForm", box.Text, CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))))
                                                 box.Close()
                                             Next
                                         End Sub
@@ -68,6 +73,7 @@ Public Class MainWindowTests
         th.SetApartmentState(Threading.ApartmentState.STA)
         th.Start()
         ready.WaitOne()
+        PendingSentAtStart = File.Exists(Path.Combine(Dir, "Sentbox", Pending))
     End Sub
 
     Shared Function Sql(ByVal text As String, ByVal ParamArray values() As Object) As Object
@@ -96,6 +102,7 @@ Public Class MainWindowTests
         Settings.POP_Username = user
         Settings.POP_Password = "secret" & user.Last()
         Directory.CreateDirectory(Path.Combine(Dir, "CPA"))
+        Directory.CreateDirectory(Path.Combine(Dir, "schemas"))
         File.Copy(Path.Combine(Data, "cpa.xml"), Path.Combine(Dir, "CPA", "CPA_it-11111_it-22222_2020-01-01.xml"), True)
         For Each xsd In {"order.xsd", "soap-envelope.xsd"}
             File.Copy(Path.Combine(Data, xsd), Path.Combine(Dir, "schemas", xsd), True)
@@ -136,6 +143,7 @@ Public Class MainWindowTests
         Next
         Assert.Equal(New Integer() {CInt(Sql("SELECT COUNT(*) FROM InBox")), CInt(Sql("SELECT COUNT(*) FROM SentBox"))}, rows)
         Assert.True(rows.Min() >= 2)
+        Assert.True(PendingSentAtStart, "a file waiting in the Outbox is sent at the start")
     End Sub
 
     <Fact>
@@ -212,6 +220,19 @@ Public Class MainWindowTests
         End Try
         OnUi(Sub() Assert.Contains("recreated message number " & id & " for resending", Win.txtLog.Text))
         Assert.Equal(retries - 1, CInt(Sql("SELECT retriesLeft FROM WaitForAck WHERE sentboxId = @p0", id)))
+
+        ' a resend that fails (no mail server) ends the wait, keeps the sent row and the Outbox watch
+        Sql("UPDATE WaitForAck SET lastSent = @p0 WHERE sentboxId = @p1", Now.AddDays(-1), id)
+        Settings.SMTP_Port = 1
+        OnUi(Sub() Win.tmrReliability.Interval = 100)
+        Try
+            WaitFor(Function() CInt(Sql("SELECT COUNT(*) FROM WaitForAck WHERE sentboxId = @p0", id)) = 0, "failed resend")
+        Finally
+            OnUi(Sub() Win.tmrReliability.Interval = 30 * 60000)
+            UseLocalServers()
+        End Try
+        Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM SentBox WHERE ID = @p0", id)))
+        Assert.True(OnUi(Function() Win.OutBoxFileSystemWatcher.EnableRaisingEvents))
     End Sub
 
     <Fact>
@@ -241,8 +262,16 @@ Public Class MainWindowTests
                         Return body IsNot Nothing
                     End Function, "action mail")
             Assert.Matches("^Message \S+ to it-22222 on MessageSent_Success", body)
+
+            ' a mail action that fails (recipient refused) leaves the events attached
+            Sql("INSERT INTO EventConfig (Enabled, Name, EventType, ActionType, MainArgument, OtherArguments) VALUES (1, @p0, 'MessageSent_Success', 'SendMail', @p1, 'nobody@elsewhere.test')", tag & "c", template)
+            Dim logged As Integer = OnUi(Function() Win.txtLog.TextLength)
+            name = Outbox("it-22222")
+            WaitFor(Function() OnUi(Function() Win.txtLog.TextLength > logged), "send logged")
+            File.Delete(Path.Combine(Dir, "Outbox", name))
+            Assert.True(EventManager.IsListening)
         Finally
-            Sql("DELETE FROM EventConfig WHERE Name IN (@p0, @p1)", tag & "a", tag & "b")
+            Sql("DELETE FROM EventConfig WHERE Name IN (@p0, @p1, @p2)", tag & "a", tag & "b", tag & "c")
         End Try
     End Sub
 
@@ -306,6 +335,17 @@ Public Class MainWindowTests
                          row.Cells("colMainArgument").Value = "t.txt"
                          row.Cells("colOtherArguments").Value = "user2@example.test"
                          frm.EventConfigBindingNavigatorSaveItem.PerformClick()
+                         ' a new rule with no action yet: its main argument cell opens the file dialog
+                         frm.BindingNavigatorAddNewItem.PerformClick()
+                         GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns("colMainArgument").Index, grid.RowCount - 1)})
+                         Assert.Equal(shown + 1, Boxes.Count)
+                         ' closing with unsaved edits: Cancel on "Save before exiting?" keeps the form open
+                         grid.CurrentCell = grid.Rows(grid.RowCount - 1).Cells("colName")
+                         grid.BeginEdit(True)
+                         frm.Close()
+                         Assert.Equal("Save before exiting?", Boxes.Last())
+                         Assert.True(frm.Visible)
+                         frm.BindingNavigatorDeleteItem.PerformClick()
                      End Using
                  End Sub)
             Assert.Equal(1, CInt(Sql("SELECT COUNT(*) FROM EventConfig WHERE Name = @p0 AND EventType = 'MessageSent_Success'", tag)))
@@ -339,13 +379,13 @@ Public Class MainWindowTests
 
     Shared Function Sent() As MSH2EventArgs
         Return New MSH2EventArgs(New SharedComponents.Message With {.PartyIdFrom = "it-11111", .PartyIdTo = "it-22222", .MessageId = "m-1@x", .MessageNumber = 42,
-                                                   .Filename = "my order.xml", .Direction = MessageDirection.Outbound}, "C:\in\att 1.pdf")
+                                                   .Filename = "my order.xml", .Direction = MessageDirection.Outbound, .PayloadDescription = "see <#DocFilename#>"}, "C:\in\att 1.pdf")
     End Function
 
     <Fact>
     Public Sub DetokenizeReplacesTokensExactlyAsWritten()
-        Dim text As String = EventManager.Detokenize("<#MyPartyID#>/<#EventName#>/<#MessageID#>/<#MsgNumber#>/<#DocFilename#>/<#AttachmentFname#>/<#RecvPartyID#>/<#messageid#>/<#Unknown#>", Sent(), EventType.MessageSent_Success)
-        Assert.Equal(Settings.MyPartyID & "/MessageSent_Success/m-1@x/42/""my order.xml""/""C:\in\att 1.pdf""/it-22222/<#messageid#>/<#Unknown#>", text)
+        Dim text As String = EventManager.Detokenize("<#MyPartyID#>/<#EventName#>/<#MessageID#>/<#MsgNumber#>/<#DocFilename#>/<#AttachmentFname#>/<#RecvPartyID#>/<#messageid#>/<#Unknown#>/<#PayloadDesc#>", Sent(), EventType.MessageSent_Success)
+        Assert.Equal(Settings.MyPartyID & "/MessageSent_Success/m-1@x/42/""my order.xml""/""C:\in\att 1.pdf""/it-22222/<#messageid#>/<#Unknown#>/see <#DocFilename#>", text)
         Assert.Equal(Path.Combine(Application.StartupPath, "SentBox", "my order.xml"), EventManager.Detokenize("<#FullDocFname#>", Sent(), EventType.AnyEvent).Trim(""""c))
     End Sub
 
@@ -356,9 +396,10 @@ Public Class MainWindowTests
     End Sub
 
     <Theory>
-    <InlineData("Sent <#MessageID#> to <#recvpartyid#>", True)>
+    <InlineData("Sent <#MessageID#> to <#RecvPartyID#>", True)>
     <InlineData("no tokens", True)>
-    <InlineData("number <#3#>", True)>
+    <InlineData("Sent <#MessageID#> to <#recvpartyid#>", False)>
+    <InlineData("number <#3#>", False)>
     <InlineData("<#MessageID#> and <#NoSuchToken#>", False)>
     Public Sub ValidateTokensAcceptsOnlyTokenNames(ByVal text As String, ByVal valid As Boolean)
         Assert.Equal(valid, EventManager.ValidateTokens(text))

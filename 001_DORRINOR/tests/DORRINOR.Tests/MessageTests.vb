@@ -94,6 +94,7 @@ Public Class MessageTests
         Assert.Equal("Seller", m.SOAPMessage.SelectSingleNode("/S12:Envelope/S12:Header/eb:Messaging/eb:UserMessage/eb:PartyInfo/eb:To/eb:Role", ns).InnerText)
         Assert.Equal(m.MessageId, m.SOAPMessage.SelectSingleNode("//eb:UserMessage/eb:MessageInfo/eb:MessageId", ns).InnerText)
         Assert.Equal("pencil", m.SOAPMessage.SelectSingleNode("/S12:Envelope/S12:Body", ns).InnerText)
+        Assert.NotNull(m.SOAPMessage.DocumentElement.GetAttributeNode("schemaLocation", "http://www.w3.org/2001/XMLSchema-instance"))
     End Sub
 
     <Fact>
@@ -156,6 +157,9 @@ Public Class MessageTests
         Dim got = Received(Prepared(2, "order-invalid.xml").SOAPMessage.OuterXml)
         Assert.Equal(SchemaValidity.Invalid, got.PayloadValidity)
         Assert.Equal(SchemaValidity.Valid, got.EnvelopeValidity)
+        ' an envelope that names no schema
+        Dim bare = Received(Text.RegularExpressions.Regex.Replace(Prepared(0).SOAPMessage.OuterXml, " xsi:schemaLocation=""[^""]*""", ""))
+        Assert.Equal(SchemaValidity.Invalid, bare.EnvelopeValidity)
     End Sub
 
     <Fact>
