@@ -292,6 +292,13 @@ Public Class MainWindowTests
                          row.Cells("colMainArgument").Value = "t.txt"
                          grid.CurrentCell = row.Cells("colOtherArguments")
                          grid.BeginEdit(True)
+                         ' a token label replaces the selected text, once
+                         Dim box As TextBox = CType(grid.EditingControl, TextBox)
+                         box.Text = "user2"
+                         Application.DoEvents()
+                         box.SelectAll()
+                         frm.ToolStripLabel1.PerformClick()
+                         Assert.Equal("<#MyPartyID#>", box.Text)
                          grid.EditingControl.Text = "user2@example.test"
                          frm.EventConfigBindingNavigatorSaveItem.PerformClick()
                          Assert.Equal(frm.EventConfigBindingSource.Count, grid.RowCount)
