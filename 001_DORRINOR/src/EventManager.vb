@@ -68,15 +68,13 @@ Public MustInherit Class EventManager
         Dim result As Boolean = True
         For Each match In matches
             currValue = match.Groups(1).Value
-            Try
-                ' Only a token name written exactly as Detokenize replaces it is valid (no other
-                ' case, no number). The first name that fails stops the scan. Text with no tokens
-                ' returns True.
-                If Not System.Enum.IsDefined(GetType(Tokens), currValue) Then Throw New ArgumentException(currValue)
-            Catch ex As Exception
+            ' Only a token name written exactly as Detokenize replaces it is valid (no other case,
+            ' no number). The first name that fails stops the scan. Text with no tokens returns
+            ' True.
+            If Not System.Enum.IsDefined(GetType(Tokens), currValue) Then
                 result = False
                 Exit For
-            End Try
+            End If
         Next
         Return result
     End Function

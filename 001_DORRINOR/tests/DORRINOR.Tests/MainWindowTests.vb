@@ -299,7 +299,7 @@ Public Class MainWindowTests
                          box.SelectAll()
                          frm.ToolStripLabel1.PerformClick()
                          Assert.Equal("<#MyPartyID#>", box.Text)
-                         grid.EditingControl.Text = "user2@example.test"
+                         box.Text = "user2@example.test"
                          frm.EventConfigBindingNavigatorSaveItem.PerformClick()
                          Assert.Equal(frm.EventConfigBindingSource.Count, grid.RowCount)
                      End Using
