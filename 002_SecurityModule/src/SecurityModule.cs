@@ -3,7 +3,6 @@ using System.Xml;
 using System.Security.Cryptography;
 using System.Security.Cryptography.Xml;
 using System.Security.Cryptography.X509Certificates;
-using System.Windows;
 using SharedComponents;
 
 namespace SecurityModule
@@ -22,14 +21,12 @@ namespace SecurityModule
             bool bVerified = false;
             SignedXml signedXml = null;
             Reference reference;
-            XmlDsigExcC14NTransform env;
-            XmlDsigEnvelopedSignatureTransform env2;
+            XmlDsigExcC14NTransform excC14nTransform;
+            XmlDsigEnvelopedSignatureTransform envelopedTransform;
             XmlElement element = null;
-            XmlElement gettedElement;
+            XmlElement signatureElement = null;
             XmlElement parentElement = null;
 
-            gettedElement = null;
-            bSigned = false;
             XmlNamespaceManager nsmgr = null;
 
             // Throws when there is no SOAP message to sign or no private key associated with the signing certificate
@@ -62,11 +59,11 @@ namespace SecurityModule
             signedXml.SignedInfo.CanonicalizationMethod = "http://www.w3.org/2001/10/xml-exc-c14n#";
             signedXml.KeyInfo.AddClause(new RSAKeyValue((RSA)signerCertificate.PublicKey.Key));
 
-            env = new XmlDsigExcC14NTransform(false);
-            env2 = new XmlDsigEnvelopedSignatureTransform();
+            excC14nTransform = new XmlDsigExcC14NTransform(false);
+            envelopedTransform = new XmlDsigEnvelopedSignatureTransform();
             reference = new Reference("");
-            reference.AddTransform(env);
-            reference.AddTransform(env2);
+            reference.AddTransform(excC14nTransform);
+            reference.AddTransform(envelopedTransform);
             signedXml.AddReference(reference);
 
             try
@@ -85,9 +82,9 @@ namespace SecurityModule
             if (bSigned)
             {
                 element = (XmlElement)xmlMsg.GetElementsByTagName("Security")[0];
-                gettedElement = signedXml.GetXml();
+                signatureElement = signedXml.GetXml();
 
-                element.AppendChild(xmlMsg.ImportNode(gettedElement, true));
+                element.AppendChild(xmlMsg.ImportNode(signatureElement, true));
             }
         }
 
@@ -100,7 +97,7 @@ namespace SecurityModule
         {
             bool bVerified;
             SignedXml signedXml;
-            XmlNodeList things = null;
+            XmlNodeList signatures = null;
             XmlElement parentElement = null;
             XmlElement element = null;
             XmlNamespaceManager nsmgr = null;
@@ -121,11 +118,11 @@ namespace SecurityModule
 
             parentElement = (XmlElement)xmlMsg.SelectSingleNode("//SOAP:Header", nsmgr);
 
-            things = xmlMsg.GetElementsByTagName("Signature");
+            signatures = xmlMsg.GetElementsByTagName("Signature");
 
             // Only a message holding exactly one signature is taken into account
-            if (things != null && things.Count == 1)
-                element = (XmlElement)things[0];
+            if (signatures != null && signatures.Count == 1)
+                element = (XmlElement)signatures[0];
             
             if (parentElement != null && element != null)
             {
@@ -165,8 +162,6 @@ namespace SecurityModule
         private static bool IsSigned(ref XmlDocument xmlMsg)
         {
             bool bIsSigned = false;
-            XmlNamespaceManager nsmgr = null;
-            nsmgr = new XmlNamespaceManager(xmlMsg.NameTable);
             if (xmlMsg != null)
                 bIsSigned = xmlMsg.GetElementsByTagName("Signature").Count > 0;
             return bIsSigned;
@@ -180,8 +175,6 @@ namespace SecurityModule
         private static bool IsEncrypted(ref XmlDocument xmlMsg)
         {
             bool bIsEncrypted = false;
-            XmlNamespaceManager nsmgr = null;
-            nsmgr = new XmlNamespaceManager(xmlMsg.NameTable);
             if (xmlMsg != null)
                 bIsEncrypted = xmlMsg.GetElementsByTagName("EncryptedData").Count > 0;
             return bIsEncrypted;
@@ -237,11 +230,10 @@ namespace SecurityModule
             // select first element containing payload in SOAP Body
             if (parentElement != null && parentElement.ChildNodes.Count > 0)
             {
-                int i;
-                for (i = 0; i < parentElement.ChildNodes.Count && parentElement.ChildNodes[i].NodeType != XmlNodeType.Element; i++) ;
-                {
-                    elementToCrypt = parentElement.ChildNodes[i] as XmlElement;
-                }
+                int i = 0;
+                while (i < parentElement.ChildNodes.Count && parentElement.ChildNodes[i].NodeType != XmlNodeType.Element)
+                    i++;
+                elementToCrypt = parentElement.ChildNodes[i] as XmlElement;
             }
 
             try
@@ -367,9 +359,7 @@ namespace SecurityModule
         /// <returns>The certificate containing the DN (named dnSubject)</returns>
         public static X509Certificate2 FindYourCertBySubjectName(string dnSubject) 
         {
-            X509Certificate2 yourCert;
-            yourCert = FindCertBySubjectName(dnSubject, StoreName.My, StoreLocation.CurrentUser);
-            return yourCert;
+            return FindCertBySubjectName(dnSubject, StoreName.My, StoreLocation.CurrentUser);
         }
 
         /// <summary>
@@ -380,9 +370,7 @@ namespace SecurityModule
         /// <returns>The certificate containing the BASE64 string associated (named strCertificate)</returns>
         public static X509Certificate2 FindYourCertByBase64String(string strCertificate)
         {
-            X509Certificate2 yourCert;
-            yourCert = FindCertByBase64String(strCertificate, StoreName.My);
-            return yourCert;
+            return FindCertByBase64String(strCertificate, StoreName.My);
         }
 
         /// <summary>
@@ -392,9 +380,7 @@ namespace SecurityModule
         /// <returns>The certificate containing the DN (named dnSubject)</returns>
         public static X509Certificate2 FindPartnerCertBySubjectName(string dnSubject)
         {
-            X509Certificate2 partnerCert;
-            partnerCert = FindCertBySubjectName(dnSubject, StoreName.TrustedPeople, StoreLocation.CurrentUser);
-            return partnerCert;
+            return FindCertBySubjectName(dnSubject, StoreName.TrustedPeople, StoreLocation.CurrentUser);
         }
 
         /// <summary>
@@ -404,15 +390,13 @@ namespace SecurityModule
         /// <returns>The certificate containing the BASE64 string associated (named strCertificate)</returns>
         public static X509Certificate2 FindPartnerCertByBase64String(string strCertificate)
         {
-            X509Certificate2 partnerCert;
-            partnerCert = FindCertByBase64String(strCertificate, StoreName.TrustedPeople);
-            return partnerCert;
+            return FindCertByBase64String(strCertificate, StoreName.TrustedPeople);
         }
 
         private static X509Certificate2 FindCertByBase64String(string strCertificate, StoreName sName)
         {
             byte[] bCert;
-            X509Certificate2 objectId = null;
+            X509Certificate2 certificate = null;
             bCert = null;
             try
             {
@@ -422,21 +406,21 @@ namespace SecurityModule
                     throw new ebMSException("EBMS:1103", "The certificate you're looking for is empty");
                 if (bCert != null)
                 {
-                    objectId = new X509Certificate2(bCert);
-                    objectId = FindCertBySubjectName(objectId.SubjectName.Name, sName, StoreLocation.CurrentUser, objectId.Thumbprint);
+                    certificate = new X509Certificate2(bCert);
+                    certificate = FindCertBySubjectName(certificate.SubjectName.Name, sName, StoreLocation.CurrentUser, certificate.Thumbprint);
                 }
             }
             catch (CryptographicException ex)
             {
                 throw new ebMSException("EBMS:1103", ex.Message);
             }
-            return objectId;
+            return certificate;
         }
 
         private static X509Certificate2 FindCertBySubjectName(string dnSubject, StoreName sName, StoreLocation sLocation, string thumbprint = null)
         {
             bool isEquals;
-            X509Certificate2 objectId = null;
+            X509Certificate2 certificate = null;
             isEquals = false;
             try
             {
@@ -445,20 +429,20 @@ namespace SecurityModule
                 X509Certificate2Collection certs = store.Certificates;
                 for (int i = 0; (i < certs.Count) && !isEquals; i++)
                 {
-                    objectId = certs[i];
+                    certificate = certs[i];
                     // Subject.Name ~ DN pour le certificat; with a thumbprint, only that very certificate
-                    isEquals = (string.Compare(objectId.SubjectName.Name.ToString(), dnSubject) == 0) && (thumbprint == null || objectId.Thumbprint == thumbprint);
+                    isEquals = (string.Compare(certificate.SubjectName.Name, dnSubject) == 0) && (thumbprint == null || certificate.Thumbprint == thumbprint);
                 }
                 // don't want to return the certificate if the CN have not been identified in the different stores
                 if (!isEquals)
-                    objectId = null;
+                    certificate = null;
                 store.Close();
             }
             catch (Exception objException)
             {
                 throw new ebMSException("EBMS:1103", objException.Message);
             }
-            return objectId;
+            return certificate;
         }
 
         /// <summary>
@@ -472,7 +456,7 @@ namespace SecurityModule
             bool opSucceded = false;
             XmlElement SOAPheader = null;
             XmlElement newElement;
-            XmlNodeList tmp;
+            XmlNodeList securityElements;
             XmlNamespaceManager nsmgr = null;
             
             nsmgr = new XmlNamespaceManager(xmlMsg.NameTable);
@@ -485,12 +469,12 @@ namespace SecurityModule
                 if (SOAPheader != null)
                 {
                     newElement = xmlMsg.CreateElement("Security", Properties.Settings.Default.WSSUri);
-                    newElement.Attributes.Append((XmlAttribute)xmlMsg.CreateAttribute("mustUnderstand"));
+                    newElement.Attributes.Append(xmlMsg.CreateAttribute("mustUnderstand"));
                     newElement.Attributes.Item(0).Value = "1";
                     SOAPheader.AppendChild(xmlMsg.ImportNode(newElement, true));
 
-                    tmp = xmlMsg.GetElementsByTagName("Security");
-                    opSucceded = tmp != null && tmp.Count == 1;
+                    securityElements = xmlMsg.GetElementsByTagName("Security");
+                    opSucceded = securityElements != null && securityElements.Count == 1;
                 }
                 else throw new ebMSException("EBMS:1101", "The message you're trying to sign is not a valid SOAP message");
             }
