@@ -44,7 +44,7 @@ namespace SqlExpressSP2Chk
                                 default:
                                     retVal = 0;
                                     break;
-                            };
+                            }
                         }
                     }
                         
@@ -78,9 +78,8 @@ namespace SqlExpressSP2Chk
         public bool DoesSubKeyExist(string keyName,string subKeyName)
         {
             bool doesExist = false;
-            RegistryKey keyLocalMachine = Registry.LocalMachine;
             String[] subKeyNames;
-            using (RegistryKey key = keyLocalMachine.OpenSubKey(keyName))
+            using (RegistryKey key = Registry.LocalMachine.OpenSubKey(keyName))
                 // Retrieve an array of string that contain all the subkey names (none when the key is missing).
                 subKeyNames = key?.GetSubKeyNames() ?? new String[0];
 
