@@ -24,25 +24,25 @@ Public Class CPA
 
     Public Sub Load(ByRef message As Message)
 
-        Dim t, CPA, a, ja, k As String
+        Dim senderChannel, cpaFileName, ackRequestedValue, retryIntervalValue, docExchangeId As String
         Dim cpaDoc As New XmlDocument
         Dim mshNSMgr As XmlNamespaceManager
-        Dim I As Integer
+        Dim retryCount As Integer
         Dim signed, encrypted As Boolean
         Dim startDate, endDate As Date
-        Dim ia As XmlNodeList
-        Dim no As XmlNode
+        Dim activityNodes As XmlNodeList
+        Dim activityNode As XmlNode
 
         ' Initialization
         _senderID = message.PartyIdFrom
         _receiverID = message.PartyIdTo
-        _securitylevel = 0
-        _transport = 0
+        _securitylevel = MessageSecurityLevel.SSLOnly
+        _transport = TransportProtocol.SMTP
         _senderAddress = Nothing
         _senderCertificate = Nothing
         _receiverAddress = Nothing
         _receiverCertificate = Nothing
-        _messageParts = 0
+        _messageParts = MessageParts.SignalOnly
         _ackRequested = False
         _retries = 0
         _retryInterval = ""
@@ -52,9 +52,9 @@ Public Class CPA
         ' The two IDs are put in the same order as in the file names. For sender "B" and receiver
         ' "A" the name starts "CPA_A_B_". String.Compare here is culture-sensitive.
         If String.Compare(SenderID, ReceiverID) < 0 Then
-            CPA = "CPA_" & SenderID & "_" & ReceiverID & "_0000-00-00.xml"
+            cpaFileName = "CPA_" & SenderID & "_" & ReceiverID & "_0000-00-00.xml"
         Else
-            CPA = "CPA_" & ReceiverID & "_" & SenderID & "_0000-00-00.xml"
+            cpaFileName = "CPA_" & ReceiverID & "_" & SenderID & "_0000-00-00.xml"
         End If
 
         For Each CPAFile As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\CPA\")
@@ -63,23 +63,23 @@ Public Class CPA
                 ' Careful! Ignore the path and extension to compare
                 CPAFile = System.IO.Path.GetFileName(CPAFile)
                 ' Do we have an agreement between this two partners?
-                If Len(CPAFile) >= Len("0000-00-00.xml") AndAlso Left(CPAFile, Len(CPAFile) - Len("0000-00-00.xml")) = Left(CPA, Len(CPAFile) - Len("0000-00-00.xml")) Then
+                If Len(CPAFile) >= Len("0000-00-00.xml") AndAlso Left(CPAFile, Len(CPAFile) - Len("0000-00-00.xml")) = Left(cpaFileName, Len(CPAFile) - Len("0000-00-00.xml")) Then
                     ' Yes, is this agreement more recent? Note that CPA files must be date with the ISO 8601 convention
                     ' aka YYYY-MM-DD
-                    If String.Compare(CPAFile, CPA) > 0 Then
+                    If String.Compare(CPAFile, cpaFileName) > 0 Then
                         ' Yes, we will preferentially choose this agreement
-                        CPA = CPAFile
+                        cpaFileName = CPAFile
                     End If
                 End If
             End If
         Next
 
-        ' If no file matched, CPA is still the "0000-00-00" placeholder name, and loading it fails
+        ' If no file matched, cpaFileName is still the "0000-00-00" placeholder name, and loading it fails
         ' with the "CPA not found" exception.
         Try
-            cpaDoc.Load(Application.StartupPath & "\CPA\" & CPA)
+            cpaDoc.Load(Application.StartupPath & "\CPA\" & cpaFileName)
         Catch
-            Throw New Exception("CPA not found, file """ & Application.StartupPath & "\CPA\" & CPA & """ missing")
+            Throw New Exception("CPA not found, file """ & Application.StartupPath & "\CPA\" & cpaFileName & """ missing")
         End Try
 
         ' Setup the namespace manager
@@ -94,15 +94,15 @@ Public Class CPA
             startDate = CDate(cpaDoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:Start", mshNSMgr).InnerText)
             endDate = CDate(cpaDoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:End", mshNSMgr).InnerText)
         Catch
-            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: bad CPA inner validity dates")
+            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: bad CPA inner validity dates")
         End Try
         ' The agreement must have started and not yet ended at the current local time.
         If startDate > Now() Or endDate < Now() Then
-            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: CPA is not yet or no longer valid")
+            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: CPA is not yet or no longer valid")
         End If
 
-        t = ""
-        a = ""
+        senderChannel = ""
+        ackRequestedValue = ""
 
         ' State 0 means no earlier exchange. The receiver's default channel and package are used
         ' instead of an action binding.
@@ -121,7 +121,7 @@ Public Class CPA
             tAddress = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:Transport[@transportId='" & ttransport & "']/tp:TransportReceiver/tp:Endpoint/@uri", mshNSMgr).Value
 
             ' Get the delivery channel
-            t = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/@defaultMshChannelId", mshNSMgr).Value
+            senderChannel = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/@defaultMshChannelId", mshNSMgr).Value
 
             ' Get the roles
             _receiverRole = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:CollaborationRole/tp:Role/@name", mshNSMgr).Value
@@ -133,31 +133,31 @@ Public Class CPA
             _action = "standard"
 
             ' Get the package ID and the Schema/XSD references.
-            Dim x, y, pk, m As String
+            Dim firstPartId, secondPartId, packagingSchema, messageSchema As String
             ' In the tp:SimplePart, the NamespaceSupported could be either the packaging or the message but since this
             ' is an eb:Mshsignal this is the packaging. The eb:Manifest is not relevant.
-            x = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & tpackage & "']/tp:CompositeList/tp:Composite/tp:Constituent[1]/@idref", mshNSMgr).Value
-            pk = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & x & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
+            firstPartId = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & tpackage & "']/tp:CompositeList/tp:Composite/tp:Constituent[1]/@idref", mshNSMgr).Value
+            packagingSchema = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & firstPartId & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
             ' A missing second constituent makes SelectSingleNode return Nothing and .Value throw.
             ' That is how a package with no attachment is detected.
             Try
                 ' Check for potential base64-encoded payload
-                y = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & tpackage & "']/tp:CompositeList/tp:Composite/tp:Constituent[2]/@idref", mshNSMgr).Value
-                m = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & y & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
+                secondPartId = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & tpackage & "']/tp:CompositeList/tp:Composite/tp:Constituent[2]/@idref", mshNSMgr).Value
+                messageSchema = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & secondPartId & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
                 _messageParts = MessageParts.SignalAndAttachments
             Catch ex As Exception
                 ' No base64-encoded attachment
-                y = ""
-                m = ""
+                secondPartId = ""
+                messageSchema = ""
             End Try
             ' If the second constituent was absent, _messageParts still holds its reset value, and
             ' a one-part package is treated as payload only.
             If _messageParts = MessageParts.SignalOnly Then _messageParts = MessageParts.PayloadOnly
-            ' A missing ackRequested attribute leaves "a" empty, so reliable messaging is not
+            ' A missing ackRequested attribute leaves ackRequestedValue empty, so reliable messaging is not
             ' requested below.
             Try
                 ' Try to get the confirmation if this is the DP filer sending the response and requesting an acknowledgment.
-                a = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:DeliveryChannel[@channelId='" & tchannel & "']/tp:MessagingCharacteristics/@ackRequested", mshNSMgr).Value
+                ackRequestedValue = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:DeliveryChannel[@channelId='" & tchannel & "']/tp:MessagingCharacteristics/@ackRequested", mshNSMgr).Value
             Catch
                 ' Eh, I guess not in any other case...
             End Try
@@ -170,7 +170,7 @@ Public Class CPA
                 Case "HTTP"
                     _transport = TransportProtocol.HTTP
                 Case Else
-                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: element ""tp:TransportProtocol"" invalid or not found")
+                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: element ""tp:TransportProtocol"" invalid or not found")
             End Select
             If _transport = TransportProtocol.SMTP Then
                 ' IndexOf must be greater than 0, so an SMTP endpoint that starts with "@" or has
@@ -178,7 +178,7 @@ Public Class CPA
                 If tAddress.IndexOf("@") > 0 Then
                     _receiverAddress = tAddress
                 Else
-                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: attribute ""tp:Endpoint[@tp:Uri]"" invalid or not found")
+                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: attribute ""tp:Endpoint[@tp:Uri]"" invalid or not found")
                 End If
             Else
                 _receiverAddress = tAddress
@@ -192,24 +192,24 @@ Public Class CPA
             Dim bta, pkgId As String
             bta = ""
             Try
-                ia = cpaDoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']//tp:CanSend/tp:ThisPartyActionBinding/tp:ActionContext2/@businessTransactionActivity", mshNSMgr)
-                For Each no In ia
+                activityNodes = cpaDoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']//tp:CanSend/tp:ThisPartyActionBinding/tp:ActionContext2/@businessTransactionActivity", mshNSMgr)
+                For Each activityNode In activityNodes
                     ' The first binding whose activity ends with "-" and the state is used. State
                     ' 3 matches "Submit-3" but not "Submit-13".
-                    If no.Value.EndsWith("-" & message.BusinessState) Then
-                        bta = no.Value
+                    If activityNode.Value.EndsWith("-" & message.BusinessState) Then
+                        bta = activityNode.Value
                         Exit For
                     End If
                 Next
             Catch ex As Exception
-                Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
+                Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
             End Try
             ' No sender binding for this state is an error rather than a fallback to the default
             ' channel.
-            If bta = "" Then Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
-            ' t is the sender's delivery channel. It also selects the action below and the
+            If bta = "" Then Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
+            ' senderChannel is the sender's delivery channel. It also selects the action below and the
             ' DocExchange for reliable messaging and security.
-            t = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']//tp:CanSend/tp:ThisPartyActionBinding[tp:ActionContext2[@businessTransactionActivity='" & bta & "']]/tp:ChannelId", mshNSMgr).InnerText
+            senderChannel = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']//tp:CanSend/tp:ThisPartyActionBinding[tp:ActionContext2[@businessTransactionActivity='" & bta & "']]/tp:ChannelId", mshNSMgr).InnerText
             pkgId = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']//tp:CanSend/tp:ThisPartyActionBinding[tp:ActionContext2[@businessTransactionActivity='" & bta & "']]/@packageId", mshNSMgr).Value
 
             ' Get the roles
@@ -218,81 +218,81 @@ Public Class CPA
 
             ' Get the service and action
             _service = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:CollaborationRole/tp:ServiceBinding/tp:Service", mshNSMgr).InnerText
-            ' The action is the sender's CanSend binding on channel t. If more than one binding
+            ' The action is the sender's CanSend binding on senderChannel. If more than one binding
             ' uses that channel, the first one in document order wins.
-            _action = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:CollaborationRole/tp:ServiceBinding/tp:CanSend[tp:ThisPartyActionBinding/tp:ChannelId='" & t & "']/tp:ThisPartyActionBinding/@action", mshNSMgr).InnerText
+            _action = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:CollaborationRole/tp:ServiceBinding/tp:CanSend[tp:ThisPartyActionBinding/tp:ChannelId='" & senderChannel & "']/tp:ThisPartyActionBinding/@action", mshNSMgr).InnerText
 
             ' Find the package ID and the corresponding schema/xsd references
-            Dim x, y, b64pk, b64m, pk, m, pkg As String
-            pk = ""
-            m = ""
-            x = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & pkgId & "']/tp:CompositeList/tp:Composite/tp:Constituent[1]/@idref", mshNSMgr).Value
-            b64pk = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & x & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
+            Dim firstPartId, secondPartId, firstLocation, secondLocation, packagingSchema, messageSchema, warning As String
+            packagingSchema = ""
+            messageSchema = ""
+            firstPartId = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & pkgId & "']/tp:CompositeList/tp:Composite/tp:Constituent[1]/@idref", mshNSMgr).Value
+            firstLocation = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & firstPartId & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
             Try
-                y = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & pkgId & "']/tp:CompositeList/tp:Composite/tp:Constituent[2]/@idref", mshNSMgr).Value
-                b64m = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & y & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
+                secondPartId = cpaDoc.SelectSingleNode("//tp:Packaging[@id='" & pkgId & "']/tp:CompositeList/tp:Composite/tp:Constituent[2]/@idref", mshNSMgr).Value
+                secondLocation = cpaDoc.SelectSingleNode("//tp:SimplePart[@id='" & secondPartId & "']/tp:NamespaceSupported/@location", mshNSMgr).Value
                 _messageParts = MessageParts.SignalAndAttachments
             Catch ex As Exception
                 ' No base64-encoded attachment
-                y = ""
-                b64m = ""
+                secondPartId = ""
+                secondLocation = ""
             End Try
             ' With only one constituent, its location is taken as the message schema.
             If _messageParts = MessageParts.SignalOnly Then
                 _messageParts = MessageParts.PayloadOnly
-                pk = ""
-                m = b64pk
+                packagingSchema = ""
+                messageSchema = firstLocation
             End If
             ' Of the two constituents, the one whose location equals the ebMS namespace setting is
             ' the packaging, and the other is the message schema. If neither matches, the payload
             ' is validated against an empty schema reference and a warning is logged.
             If _messageParts = MessageParts.SignalAndAttachments Then
-                If b64pk = My.Settings.NS_eb Then
+                If firstLocation = My.Settings.NS_eb Then
                     ' The package is actually the eb
-                    pk = b64pk
-                    m = b64m
-                ElseIf b64m = My.Settings.NS_eb Then
+                    packagingSchema = firstLocation
+                    messageSchema = secondLocation
+                ElseIf secondLocation = My.Settings.NS_eb Then
                     ' The package is actually the eb
-                    pk = b64m
-                    m = b64pk
+                    packagingSchema = secondLocation
+                    messageSchema = firstLocation
                 Else
                     ' Couldn't find the eb one... Odd. Might not even be a valid attachment...
-                    pk = ""
-                    m = ""
-                    Logger.AddEntry(LogEntryType.SystemWarning, "ebMS namespace is inconsistent between CPA (" & CPA & ") and settings")
+                    packagingSchema = ""
+                    messageSchema = ""
+                    Logger.AddEntry(LogEntryType.SystemWarning, "ebMS namespace is inconsistent between CPA (" & cpaFileName & ") and settings")
                 End If
             End If
 
             ' A payload that fails validation is only marked Invalid and logged. Processing goes
             ' on.
-            If Utilities.ValidateXmlDocument(message.SOAPPayload, m, xsdErrors) = True Then
+            If Utilities.ValidateXmlDocument(message.SOAPPayload, messageSchema, xsdErrors) = True Then
                 message.PayloadValidity = SchemaValidity.Valid
             Else
                 message.PayloadValidity = SchemaValidity.Invalid
                 If message.Direction = MessageDirection.Out Then
-                    pkg = "WARNING: the message you are sending "
+                    warning = "WARNING: the message you are sending "
                 Else
-                    pkg = "WARNING: the message received "
+                    warning = "WARNING: the message received "
                 End If
-                pkg &= "is not valid against schema (ID: " & message.MessageId & ")"
-                Logger.AddEntry(LogEntryType.SystemWarning, pkg)
+                warning &= "is not valid against schema (ID: " & message.MessageId & ")"
+                Logger.AddEntry(LogEntryType.SystemWarning, warning)
             End If
 
             bta = ""
             Try
                 ' The receiver's CanReceive binding for the same state decides the channel, and
                 ' from it the transport and address.
-                ia = cpaDoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']//tp:CanReceive/tp:ThisPartyActionBinding/tp:ActionContext2/@businessTransactionActivity", mshNSMgr)
-                For Each no In ia
-                    If no.Value.EndsWith("-" & message.BusinessState) Then
-                        bta = no.Value
+                activityNodes = cpaDoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']//tp:CanReceive/tp:ThisPartyActionBinding/tp:ActionContext2/@businessTransactionActivity", mshNSMgr)
+                For Each activityNode In activityNodes
+                    If activityNode.Value.EndsWith("-" & message.BusinessState) Then
+                        bta = activityNode.Value
                         Exit For
                     End If
                 Next
             Catch ex As Exception
-                Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
+                Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
             End Try
-            If bta = "" Then Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
+            If bta = "" Then Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: no valid CanSend element found fot BusinessState = " & message.BusinessState)
 
             Dim pchannel As String
             Dim ptransport As String
@@ -306,7 +306,7 @@ Public Class CPA
 
             Try
                 ' Try to get the confirmation on the reply of a previous message
-                a = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:DeliveryChannel[@channelId='" & pchannel & "']/tp:MessagingCharacteristics/@ackRequested", mshNSMgr).Value
+                ackRequestedValue = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & ReceiverID & "_party-1']/tp:DeliveryChannel[@channelId='" & pchannel & "']/tp:MessagingCharacteristics/@ackRequested", mshNSMgr).Value
             Catch
                 ' Eh, I guess not in any other case...
             End Try
@@ -317,14 +317,14 @@ Public Class CPA
                 Case "HTTP"
                     _transport = TransportProtocol.HTTP
                 Case Else
-                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: element ""tp:TransportProtocol"" invalid or not found")
+                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: element ""tp:TransportProtocol"" invalid or not found")
             End Select
             If _transport = TransportProtocol.SMTP Then
                 ' Same rule as the first-message branch.
                 If paddress.IndexOf("@") > 0 Then
                     _receiverAddress = paddress
                 Else
-                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & CPA & """: attribute ""tp:Endpoint[@uri]"" invalid or not found")
+                    Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: attribute ""tp:Endpoint[@uri]"" invalid or not found")
                 End If
             Else
                 _receiverAddress = paddress
@@ -378,28 +378,28 @@ Public Class CPA
 
         signed = False
         encrypted = False
-        I = 0
-        ja = ""
-        k = ""
+        retryCount = 0
+        retryIntervalValue = ""
+        docExchangeId = ""
 
         ' Get the reliable message parameters, why these are in the DocExchange part and not the service binding is
         ' a mystery to me.
         If _messageParts = MessageParts.SignalAndAttachments Then
-            ' k stays empty outside this branch, so the security lookups below run only for
+            ' docExchangeId stays empty outside this branch, so the security lookups below run only for
             ' signal-plus-attachment messages.
-            k = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DeliveryChannel[@channelId='" & t & "']/@docExchangeId", mshNSMgr).Value
+            docExchangeId = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DeliveryChannel[@channelId='" & senderChannel & "']/@docExchangeId", mshNSMgr).Value
             ' The check is case-insensitive. Any value other than "always" leaves acknowledgement
             ' off.
-            If a.ToLower = "always" Then
+            If ackRequestedValue.ToLower = "always" Then
                 Try
                     ' Retries and interval are stored only after both are read. A non-integer
                     ' Retries or a missing node leaves them at their reset values with no
                     ' acknowledgement.
-                    I = CInt(cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & k & "']/tp:ebXMLSenderBinding/tp:ReliableMessaging/tp:Retries", mshNSMgr).InnerText)
-                    ja = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & k & "']/tp:ebXMLSenderBinding/tp:ReliableMessaging/tp:RetryInterval", mshNSMgr).InnerText
+                    retryCount = CInt(cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & docExchangeId & "']/tp:ebXMLSenderBinding/tp:ReliableMessaging/tp:Retries", mshNSMgr).InnerText)
+                    retryIntervalValue = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & docExchangeId & "']/tp:ebXMLSenderBinding/tp:ReliableMessaging/tp:RetryInterval", mshNSMgr).InnerText
                     _ackRequested = True
-                    _retries = I
-                    _retryInterval = ja
+                    _retries = retryCount
+                    _retryInterval = retryIntervalValue
                 Catch ex As Exception
                     _ackRequested = False
                 End Try
@@ -408,21 +408,21 @@ Public Class CPA
             ' Get the security 
             ' Matching with regular expression didn't work...So, a try/catch then.
 
-            Dim q, r As String
-            q = ""
+            Dim signingCertificateId, encryptionSecurityId As String
+            signingCertificateId = ""
             Try
                 ' Signing is inferred only from the presence of a signing certificate reference in
                 ' the sender's DocExchange.
-                q = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & k & "']/tp:ebXMLSenderBinding/tp:SenderNonRepudiation/tp:SigningCertificateRef/@certId", mshNSMgr).Value
+                signingCertificateId = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & docExchangeId & "']/tp:ebXMLSenderBinding/tp:SenderNonRepudiation/tp:SigningCertificateRef/@certId", mshNSMgr).Value
                 signed = True
             Catch ex As Exception
                 signed = False
             End Try
-            r = ""
+            encryptionSecurityId = ""
             Try
                 ' Encryption is inferred only from the presence of an encryption details
                 ' reference.
-                r = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & k & "']/tp:ebXMLSenderBinding/tp:SenderDigitalEnvelope/tp:EncryptionSecurityDetailsRef/@securityId", mshNSMgr).Value
+                encryptionSecurityId = cpaDoc.SelectSingleNode("//tp:PartyInfo[tp:PartyId='" & SenderID & "_party-1']/tp:DocExchange[@docExchangeId='" & docExchangeId & "']/tp:ebXMLSenderBinding/tp:SenderDigitalEnvelope/tp:EncryptionSecurityDetailsRef/@securityId", mshNSMgr).Value
                 encrypted = True
             Catch ex As Exception
                 encrypted = False
@@ -513,12 +513,12 @@ Public Class CPA
             Return _receiverCertificate
         End Get
     End Property
-    ReadOnly Property SenderID()
+    ReadOnly Property SenderID() As String
         Get
             Return _senderID
         End Get
     End Property
-    ReadOnly Property SenderAddress()
+    ReadOnly Property SenderAddress() As String
         Get
             Return _senderAddress
         End Get
@@ -555,10 +555,10 @@ Public Class CPA
     ''' <remarks></remarks>
     Public Shared Function GetPartyList() As ArrayList
 
-        Dim t() As String
-        Dim p As New ArrayList
+        Dim parties() As String
+        Dim partners As New ArrayList
 
-        ReDim t(1)
+        ReDim parties(1)
 
         ' This is a bit of a "fake" procedure, it actually looks for
         ' agreements files and extract the partner name in them to
@@ -577,17 +577,17 @@ Public Class CPA
                 ' so we can split the name just like I did and extract the2 parties.
                 Try
                     ' Party IDs must not contain "_" or the split gives wrong names. A name with
-                    ' no "_" throws on t(1) and is silently skipped.
-                    t = CPAFile.Split("_"c)
+                    ' no "_" throws on parties(1) and is silently skipped.
+                    parties = CPAFile.Split("_"c)
                     ' Only agreements of the own party count: the other party is added, each once.
-                    If t(1) = My.Settings.MyPartyID And Not p.Contains(t(0)) Then p.Add(t(0))
-                    If t(0) = My.Settings.MyPartyID And Not p.Contains(t(1)) Then p.Add(t(1))
+                    If parties(1) = My.Settings.MyPartyID And Not partners.Contains(parties(0)) Then partners.Add(parties(0))
+                    If parties(0) = My.Settings.MyPartyID And Not partners.Contains(parties(1)) Then partners.Add(parties(1))
                 Catch
                 End Try
             End If
         Next
 
-        Return p
+        Return partners
 
     End Function
 
@@ -598,73 +598,73 @@ Public Class CPA
     ''' </summary>
     Public Shared Function GetEmailAddresses(ByVal PartnerId As String) As String()
 
-        Dim t As String ' First file found
-        Dim tcpadoc As XmlDocument ' Loaded File
+        Dim cpaFileName As String ' First file found
+        Dim cpaDoc As XmlDocument ' Loaded File
         Dim mshNSMgr As XmlNamespaceManager
-        Dim z As List(Of String)
-        Dim tb As Date, tc As Date
-        Dim ta As XmlNodeList
-        Dim tI As Integer
+        Dim addresses As List(Of String)
+        Dim startDate As Date, endDate As Date
+        Dim endpoints As XmlNodeList
+        Dim i As Integer
 
-        z = New List(Of String)
-        tcpadoc = New XmlDocument
+        addresses = New List(Of String)
+        cpaDoc = New XmlDocument
 
 
         If String.Compare(My.Settings.MyPartyID, PartnerId) < 0 Then
             ' This starting name sorts below any real dated file name, so any matching agreement
             ' replaces it.
-            t = "CPA_" & My.Settings.MyPartyID & "_" & PartnerId & "_0000-00-00_0.xml"
+            cpaFileName = "CPA_" & My.Settings.MyPartyID & "_" & PartnerId & "_0000-00-00_0.xml"
         Else
-            t = "CPA_" & PartnerId & "_" & My.Settings.MyPartyID & "_0000-00-00_0.xml"
+            cpaFileName = "CPA_" & PartnerId & "_" & My.Settings.MyPartyID & "_0000-00-00_0.xml"
         End If
 
-        For Each tF As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\CPA\")
+        For Each cpaFile As String In My.Computer.FileSystem.GetFiles(Application.StartupPath & "\CPA\")
             ' We only consider XML files
-            If System.IO.Path.GetExtension(tF).EndsWith(".xml") = True Then
+            If System.IO.Path.GetExtension(cpaFile).EndsWith(".xml") = True Then
                 ' Careful! Ignore the path and extension to compare
-                tF = System.IO.Path.GetFileName(tF)
+                cpaFile = System.IO.Path.GetFileName(cpaFile)
                 ' Do we have an agreement between this two partners?
-                If Len(tF) >= Len("0000-00-00.xml") AndAlso Left(tF, Len(tF) - Len("0000-00-00.xml")) = Left(t, Len(tF) - Len("0000-00-00.xml")) Then
+                If Len(cpaFile) >= Len("0000-00-00.xml") AndAlso Left(cpaFile, Len(cpaFile) - Len("0000-00-00.xml")) = Left(cpaFileName, Len(cpaFile) - Len("0000-00-00.xml")) Then
                     ' Yes, is this agreement more recent? Note that CPA files must be date with the ISO 8601 convention
                     ' aka YYYY-MM-DD
-                    If String.Compare(tF, t) > 0 Then
+                    If String.Compare(cpaFile, cpaFileName) > 0 Then
                         ' Yes, we will preferentially choose this agreement
-                        t = tF
+                        cpaFileName = cpaFile
                     End If
                 End If
             End If
         Next
 
         Try
-            tcpadoc.Load(Application.StartupPath & "\CPA\" & t)
+            cpaDoc.Load(Application.StartupPath & "\CPA\" & cpaFileName)
         Catch
-            Throw New Exception("CPA not found, file """ & Application.StartupPath & "\CPA\" & t & """ missing")
+            Throw New Exception("CPA not found, file """ & Application.StartupPath & "\CPA\" & cpaFileName & """ missing")
         End Try
 
         ' Setup the namespace manager
-        mshNSMgr = New XmlNamespaceManager(tcpadoc.NameTable)
+        mshNSMgr = New XmlNamespaceManager(cpaDoc.NameTable)
         mshNSMgr.AddNamespace("tp", My.Settings.NS_tp)
 
         ' Verify that the agreement is still valid
         Try
-            tb = CDate(tcpadoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:Start", mshNSMgr).InnerText)
-            tc = CDate(tcpadoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:End", mshNSMgr).InnerText)
+            startDate = CDate(cpaDoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:Start", mshNSMgr).InnerText)
+            endDate = CDate(cpaDoc.SelectSingleNode("tp:CollaborationProtocolAgreement/tp:End", mshNSMgr).InnerText)
         Catch
-            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & t & """: bad CPA inner validity dates")
+            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: bad CPA inner validity dates")
         End Try
-        If tb > Now() Or tc < Now() Then
-            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & t & """: CPA is not yet or no longer valid")
+        If startDate > Now() Or endDate < Now() Then
+            Throw New Exception("Error processing CPA file """ & Application.StartupPath & "\CPA\" & cpaFileName & """: CPA is not yet or no longer valid")
         End If
 
 
         ' All of the partner's SMTP receivers are collected, not only the default channel's.
-        ta = tcpadoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & PartnerId & "_party-1']//tp:TransportReceiver[tp:TransportProtocol='SMTP']/tp:Endpoint/@uri", mshNSMgr)
+        endpoints = cpaDoc.SelectNodes("//tp:PartyInfo[tp:PartyId='" & PartnerId & "_party-1']//tp:TransportReceiver[tp:TransportProtocol='SMTP']/tp:Endpoint/@uri", mshNSMgr)
 
-        For tI = 0 To ta.Count - 1
-            If ta.Item(tI).Value.IndexOf("@") > 0 Then z.Add(ta.Item(tI).Value)
+        For i = 0 To endpoints.Count - 1
+            If endpoints.Item(i).Value.IndexOf("@") > 0 Then addresses.Add(endpoints.Item(i).Value)
         Next
 
-        Return z.ToArray
+        Return addresses.ToArray
 
     End Function
 
