@@ -60,8 +60,8 @@ Public MustInherit Class EventManager
         ' or the warning and the replacement disagree. The lazy group captures each token name up
         ' to the nearest end marker.
         Dim RegExp As String = My.Settings.Token_RegExpStart & "(.+?)" & My.Settings.Token_RegExpEnd
-        Dim rgxTokenFinder As Object = New System.Text.RegularExpressions.Regex(RegExp, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Compiled Or System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace)
-        Dim matches As System.Text.RegularExpressions.MatchCollection = rgxTokenFinder.matches(text)
+        Dim rgxTokenFinder As New System.Text.RegularExpressions.Regex(RegExp, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Compiled Or System.Text.RegularExpressions.RegexOptions.Singleline Or System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace)
+        Dim matches As System.Text.RegularExpressions.MatchCollection = rgxTokenFinder.Matches(text)
 
         Dim match As System.Text.RegularExpressions.Match
         Dim currValue As String
@@ -181,16 +181,16 @@ Public MustInherit Class EventManager
                                     ' leaves "DORRINOR Event".
                                     Dim EmailTemplate As String = System.IO.Path.GetFileName(action.MainArgument)
                                     Dim EmailSubject As String = "DORRINOR Event"
-                                    Dim firstIndexOf_ As Object = EmailTemplate.IndexOf("_")
-                                    Dim lastIndexOf__ As Object = EmailTemplate.LastIndexOf(".")
-                                    If firstIndexOf_ > 0 And lastIndexOf__ > firstIndexOf_ Then
-                                        EmailSubject = EmailTemplate.Substring(firstIndexOf_ + 1, lastIndexOf__ - firstIndexOf_ - 1)
-                                    ElseIf firstIndexOf_ < 0 And lastIndexOf__ > 0 Then
-                                        EmailSubject = EmailTemplate.Substring(0, lastIndexOf__)
-                                    ElseIf firstIndexOf_ < 0 And lastIndexOf__ < 0 Then
+                                    Dim firstUnderscore As Integer = EmailTemplate.IndexOf("_")
+                                    Dim lastDot As Integer = EmailTemplate.LastIndexOf(".")
+                                    If firstUnderscore > 0 And lastDot > firstUnderscore Then
+                                        EmailSubject = EmailTemplate.Substring(firstUnderscore + 1, lastDot - firstUnderscore - 1)
+                                    ElseIf firstUnderscore < 0 And lastDot > 0 Then
+                                        EmailSubject = EmailTemplate.Substring(0, lastDot)
+                                    ElseIf firstUnderscore < 0 And lastDot < 0 Then
                                         EmailSubject = EmailTemplate
-                                    ElseIf firstIndexOf_ > 0 And lastIndexOf__ < 0 Then
-                                        EmailSubject = EmailTemplate.Substring((firstIndexOf_ + 1))
+                                    ElseIf firstUnderscore > 0 And lastDot < 0 Then
+                                        EmailSubject = EmailTemplate.Substring(firstUnderscore + 1)
                                     End If
 
                                     Dim EmailBody As String = My.Computer.FileSystem.ReadAllText(EmailTemplateFN)
@@ -286,7 +286,7 @@ Public MustInherit Class EventManager
             text = Replace(text, My.Settings.Token_DelimiterStart & "MSH2Folder" & My.Settings.Token_DelimiterEnd, Application.StartupPath)
             text = Replace(text, My.Settings.Token_DelimiterStart & "EventName" & My.Settings.Token_DelimiterEnd, raisedEvent.ToString)
         Else
-            Dim msg As Message = CType(arg, MSH2EventArgs).MSH2Message
+            Dim msg As Message = arg.MSH2Message
             Dim sbFullPath As String
             ' Each token's value is looked up and all markers are replaced in one pass at the end,
             ' so a marker inside an inserted value (a message field) stays as it is.
@@ -342,7 +342,6 @@ Public MustInherit Class EventManager
         If Not ResendMessageList Is Nothing Then
             Dim FileName As String
             For Each MsgNum As Integer In ResendMessageList
-                FileName = ""
                 ' rigenerazione ed invio dell'xml dalla cache XMLCache
                 FileName = DB.SaveMessageToFile(MsgNum, "Resend")
                 If FileName = "" Then
