@@ -121,7 +121,7 @@ Partial Class Main
         Me.SentBoxTableAdapter = New DORRINOR.DS_SentBoxTableAdapters.SentBoxTableAdapter()
         Me.InBoxTableAdapter = New DORRINOR.DS_InBoxTableAdapters.InBoxTableAdapter()
         Me.tmrReliability = New System.Windows.Forms.Timer(Me.components)
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrExportPolling = New System.Windows.Forms.Timer(Me.components)
         Me.splitMain.Panel1.SuspendLayout()
         Me.splitMain.Panel2.SuspendLayout()
         Me.splitMain.SuspendLayout()
@@ -967,5 +967,5 @@ Partial Class Main
     Friend WithEvents SentBoxTableAdapter As DORRINOR.DS_SentBoxTableAdapters.SentBoxTableAdapter
     Friend WithEvents InBoxTableAdapter As DORRINOR.DS_InBoxTableAdapters.InBoxTableAdapter
     Friend WithEvents tmrReliability As System.Windows.Forms.Timer
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrExportPolling As System.Windows.Forms.Timer
 End Class

@@ -1,6 +1,6 @@
 Imports System.Runtime.CompilerServices
-Imports DORRINOR.SharedComponents
-Imports SecurityModule.Crypto
+Imports SharedComponents
+Imports SecurityModule
 Imports DataGridViewAutoFilter
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
@@ -94,10 +94,9 @@ Partial Public Class Main
         ev.ShowDialog()
     End Sub
     Private Sub HelponlineToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles HelponlineToolStripMenuItem.Click
-        Dim url As String = My.Settings.HelpUrl
         ' Starting a URL goes through the shell, so it opens in the default handler for that
         ' address.
-        Process.Start(url)
+        Process.Start(My.Settings.HelpUrl)
     End Sub
 
     ''' <summary>

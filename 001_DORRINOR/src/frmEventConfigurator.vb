@@ -122,21 +122,21 @@ Public Class frmEventConfigurator
         If Not argTextBox.Focused Then Exit Sub
 
         'definisco la stringa da inserire
-        Dim tmpString As String = My.Settings.Token_DelimiterStart & (TryCast(sender, ToolStripLabel)).Tag & My.Settings.Token_DelimiterEnd
+        Dim token As String = My.Settings.Token_DelimiterStart & (TryCast(sender, ToolStripLabel)).Tag & My.Settings.Token_DelimiterEnd
 
         'determino la posizione del cursore
-        Dim tmpPos As Integer = argTextBox.SelectionStart
+        Dim caretPosition As Integer = argTextBox.SelectionStart
 
         'abbondo se c'è una selezione
         If argTextBox.SelectionLength > 0 Then
-            argTextBox.SelectedText = tmpString
+            argTextBox.SelectedText = token
         Else
             'inserisco nella posizione del cursore
-            argTextBox.Text = argTextBox.Text.Insert(argTextBox.SelectionStart, tmpString)
+            argTextBox.Text = argTextBox.Text.Insert(argTextBox.SelectionStart, token)
         End If
 
         'sposto il cursore alla fine del token
-        If argTextBox.Text.Length >= tmpPos + tmpString.Length Then argTextBox.SelectionStart = tmpPos + tmpString.Length
+        If argTextBox.Text.Length >= caretPosition + token.Length Then argTextBox.SelectionStart = caretPosition + token.Length
 
     End Sub
 

@@ -114,7 +114,7 @@ Partial Class frmMain
         Me.SentBoxTableAdapter = New DORRINOR.DS_SentBoxTableAdapters.SentBoxTableAdapter
         Me.InBoxTableAdapter = New DORRINOR.DS_InBoxTableAdapters.InBoxTableAdapter
         Me.tmrReliability = New System.Windows.Forms.Timer(Me.components)
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrExportPolling = New System.Windows.Forms.Timer(Me.components)
         Me.splitMain.Panel1.SuspendLayout()
         Me.splitMain.Panel2.SuspendLayout()
         Me.splitMain.SuspendLayout()
@@ -776,9 +776,9 @@ Partial Class frmMain
         '
         Me.InBoxTableAdapter.ClearBeforeFill = True
         '
-        'Timer1
+        'tmrExportPolling
         '
-        Me.Timer1.Interval = 60000
+        Me.tmrExportPolling.Interval = 60000
         '
         'frmMain
         '
@@ -923,6 +923,6 @@ Partial Class frmMain
     Friend WithEvents ErrorDescriptionDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DeletedDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SourceDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrExportPolling As System.Windows.Forms.Timer
 
 End Class

@@ -66,8 +66,8 @@ Partial Public Class Main
         If My.Settings.EnableExportPolling Then
             ' Unlike the other timers, this setting is used directly as milliseconds, so 60000
             ' means one minute.
-            Timer1.Interval = CInt(My.Settings.ExportPollingInterval)
-            Timer1.Enabled = True
+            tmrExportPolling.Interval = CInt(My.Settings.ExportPollingInterval)
+            tmrExportPolling.Enabled = True
         End If
 
         'subscribe events
@@ -149,9 +149,7 @@ Partial Public Class Main
                     If My.Application.UICulture.Name = "en" Then msg = "Send file """ & fileName & """?"
                     If My.Application.UICulture.Name = "it" Then msg = "Inviare il file """ & fileName & """?"
 
-                    ' Combining OkCancel (1) with AbortRetryIgnore (2) gives 3, the YesNoCancel
-                    ' button set, which is why the cases below test Yes, No and Cancel.
-                    Select Case MsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Application.ProductName)
+                    Select Case MsgBox(msg, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, Application.ProductName)
                         Case MsgBoxResult.Cancel
                             ' Cancel stops the whole batch, so this file and any later files stay
                             ' in the Outbox for the next run.
@@ -167,10 +165,10 @@ Partial Public Class Main
 
                 Try 'to prepare message from file
                     'creates a task in sentbox and get its id
-                    Dim res As Integer = DB.InsertSentboxPlaceholder()
+                    Dim sentboxId As Integer = DB.InsertSentboxPlaceholder()
 
                     'creates the message object and saves it to the db
-                    m.PrepareMessageFromFile(s, res)
+                    m.PrepareMessageFromFile(s, sentboxId)
 
                     Try 'to send the message
                         Communication.Send(m) '<----------------------
@@ -178,7 +176,7 @@ Partial Public Class Main
                         ' The placeholder and the wait-for-ack entry are undone so the reliability
                         ' timer does not pick up a message that never left. The rethrow reaches
                         ' the outer Catch, which logs it and ends the whole batch.
-                        DB.DeleteSentboxPlaceholder(res)
+                        DB.DeleteSentboxPlaceholder(sentboxId)
                         DB.RemoveWaitForAck(m.MessageId)
                         RaiseEvent MessageSentFailure(EventType.MessageSent_Failure, New MSH2EventArgs(m))
                         Throw ex
@@ -187,9 +185,9 @@ Partial Public Class Main
                     Try 'to save the sent message in DB
                         ' At this point Send has already returned, so a failure here rolls back
                         ' the database records of a message that did go out.
-                        DB.SaveMessage(m, res) 'insert in db
+                        DB.SaveMessage(m, sentboxId) 'insert in db
                     Catch ex As Exception
-                        DB.DeleteSentboxPlaceholder(res)
+                        DB.DeleteSentboxPlaceholder(sentboxId)
                         DB.RemoveWaitForAck(m.MessageId)
                         Throw ex
                     End Try
@@ -202,9 +200,7 @@ Partial Public Class Main
 
                     'postprocessing
                     If My.Settings.EnableSentPostProcess Then
-                        Dim id As String = ""
-                        id = m.UniqueLocalId
-                        SentProstProcess(id)
+                        SentPostProcess(m.UniqueLocalId)
                     End If
 
                 Catch ex As ebMSException
@@ -233,7 +229,7 @@ Partial Public Class Main
     ''' Starts the configured program and returns at once without waiting for it. The id is put in
     ''' place of {0} in the argument format.
     ''' </summary>
-    Private Sub SentProstProcess(ByVal docId As String)
+    Private Sub SentPostProcess(ByVal docId As String)
         ' Prepare the process to run
         Dim sentPostProcess As New Process()
         sentPostProcess.StartInfo.FileName = My.Settings.SentPostProcess
@@ -307,16 +303,14 @@ Partial Public Class Main
 
                     'postprocessing
                     If My.Settings.EnableReceivePostProcess Then
-                        Dim id As Integer = 0
                         ' This has to follow SaveMessage, because the number is read from the row
                         ' that call inserts.
-                        id = DB.GetReceivedMessageNumber(NewMessage.MessageId)
+                        Dim id As Integer = DB.GetReceivedMessageNumber(NewMessage.MessageId)
 
-                        Dim xmlfile As String = ""
                         ' The id is the inbox row number looked up after the save. With
                         ' StartupPath C:\App, party P1 and number 42 this gives
                         ' C:\App\Inbox\DORRINOR_P1_42.xml, the file SavePayloadToDisk wrote.
-                        xmlfile = Application.StartupPath & "\Inbox\DORRINOR_" & NewMessage.PartyIdFrom & "_" & id & ".xml"
+                        Dim xmlfile As String = Application.StartupPath & "\Inbox\DORRINOR_" & NewMessage.PartyIdFrom & "_" & id & ".xml"
                         ReceivePostProcess(xmlfile)
 
                     End If
@@ -331,9 +325,9 @@ Partial Public Class Main
                     ' The receipt is prepared for discarded duplicates too, since this block is
                     ' outside the Discarded test. When this returns False nothing is sent and the
                     ' ack is not marked as sent.
-                    Dim res As Boolean = m.PrepareReceiptMessage(NewMessage.PartyIdFrom, NewMessage.MessageId, NewMessage)
+                    Dim prepared As Boolean = m.PrepareReceiptMessage(NewMessage.PartyIdFrom, NewMessage.MessageId, NewMessage)
                     'sending
-                    If res Then
+                    If prepared Then
                         Communication.Send(m) '<----------------
                         ' The ack is marked only after Send returns. A failed send is logged below
                         ' and the loop moves on to the next message.
@@ -465,9 +459,9 @@ Partial Public Class Main
     Private Sub DisplayMessageWindow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridInBox.CellDoubleClick
         ' RowIndex is -1 when the header is double-clicked.
         If e.RowIndex <> -1 Then
-            ' Cells(0) is the first column, which is bound to the ID field.
-            Dim messageId As String = CStr(gridInBox.Rows(e.RowIndex).Cells(0).Value)
-            Dim messageWin As New frmShowMessage(messageId, CStr(gridInBox.Rows(e.RowIndex).Cells(sourceFilename.Index).Value))
+            ' inboxID is the column bound to the ID field.
+            Dim messageNumber As String = CStr(gridInBox.Rows(e.RowIndex).Cells(inboxID.Index).Value)
+            Dim messageWin As New frmShowMessage(messageNumber, CStr(gridInBox.Rows(e.RowIndex).Cells(sourceFilename.Index).Value))
             messageWin.ShowDialog()
         End If
     End Sub
@@ -476,7 +470,7 @@ Partial Public Class Main
     ''' Minimizing hides the form and shows only the tray icon. Normal or maximized hides the icon
     ''' again.
     ''' </summary>
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub Main_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Dim msg As String = ""
         If My.Application.UICulture.Name = "en" Then msg = Application.ProductName & " is running in background." & vbCrLf
         If My.Application.UICulture.Name = "it" Then msg = Application.ProductName & " è in esecuzione in background." & vbCrLf
@@ -517,9 +511,7 @@ Partial Public Class Main
 
     Private Sub LaunchCPAFastEditorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LaunchCPAFastEditorToolStripMenuItem.Click
         ' Process.Start with a path or URL opens it with the shell's default handler.
-        Dim CPAeditorPath As String = My.Settings.CPA_FastEditorUrl
-
-        Process.Start(CPAeditorPath)
+        Process.Start(My.Settings.CPA_FastEditorUrl)
 
     End Sub
 
@@ -527,7 +519,7 @@ Partial Public Class Main
     ''' Each tick starts the export program without waiting, so runs can overlap when one takes
     ''' longer than the interval.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub tmrExportPolling_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrExportPolling.Tick
 
         Dim exportProcess As New Process()
         exportProcess.StartInfo.FileName = My.Settings.ExportProcess
@@ -552,11 +544,9 @@ Partial Public Class Main
 
         If msgToResendList IsNot Nothing Then
             For Each item As Integer In msgToResendList
-                Dim fileName As String = ""
-
                 ' The stored message is written to the Resend folder and rebuilt under its
                 ' original sentbox id, so the resend reuses that row.
-                fileName = DB.SaveMessageToFile(item, "Resend")
+                Dim fileName As String = DB.SaveMessageToFile(item, "Resend")
 
                 If My.Application.UICulture.Name = "en" Then txtLog.Text = Now.ToString("dd/MM/yyyy HH:mm:ss") & " - Recreated message number " & item & " for resending: wait time for receipt (ACK) expired." & vbCrLf & txtLog.Text
                 If My.Application.UICulture.Name = "it" Then txtLog.Text = Now.ToString("dd/MM/yyyy HH:mm:ss") & " - Ho ricreato il messaggio numero " & item & " per la rispedizione: è terminato il tempo di attesa per la ricevuta (ACK)." & vbCrLf & txtLog.Text

@@ -14,7 +14,7 @@ Public Class frmShowCPA
     End Sub
 
 
-    Private Sub frmShowMessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmShowCPA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim CpaFilename As String
         Dim CpaFileInfo As IO.FileInfo
 
@@ -38,7 +38,7 @@ Public Class frmShowCPA
 
     End Sub
 
-    Private Sub wbMessage_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles wbCPA.DocumentCompleted
+    Private Sub wbCPA_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles wbCPA.DocumentCompleted
         ' Replaces the "Loading..." title once the page has finished loading.
         Me.Text = tsCbCpaFilename.SelectedItem.ToString
     End Sub

@@ -1,19 +1,19 @@
 Public Class frmShowMessage
 
-    Private msgNumber As String
+    Private messageNumber As String
     Private filename As String
 
     ''' <summary>
-    ''' messageIdToShow is the key used to fetch the payload from the database. filenameToShow is
+    ''' messageNumberToShow is the key used to fetch the payload from the database. filenameToShow is
     ''' looked for under Inbox first, then as given.
     ''' </summary>
-    Sub New(ByVal messageIdToShow As String, ByVal filenameToShow As String)
+    Sub New(ByVal messageNumberToShow As String, ByVal filenameToShow As String)
 
         ' Questa chiamata è richiesta da Progettazione Windows Form.
         InitializeComponent()
 
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
-        msgNumber = messageIdToShow
+        messageNumber = messageNumberToShow
         filename = filenameToShow
 
     End Sub
@@ -40,7 +40,7 @@ Public Class frmShowMessage
                     Try
                         ' The rebuilt file is saved at the given path, not under Inbox, so it is
                         ' opened through the FromInbox = False branch.
-                        DB.GetReceivedMessagePayload(msgNumber).Save(filename)
+                        DB.GetReceivedMessagePayload(messageNumber).Save(filename)
 
                     Catch ex As Exception
                         MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
